@@ -1,0 +1,277 @@
+Imports System.IO
+Imports System.Net
+
+Partial Public Class TelleNor
+    Inherits System.Windows.Forms.Form
+
+    Private Sub cmdpdf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdpdf.Click
+        Dim seguir As Boolean = False
+        Dim locatio As New jalmetro.Servicevelnetro
+        Dim teb1 As Boolean
+        Dim teb2 As Boolean
+        Dim ocat As String
+        Dim oFile As oFile_Type
+        Dim JalmeTroResult1 As New jalmetro.UploadFile_Type
+        Dim JalmeTroResult2 As New jalmetro.UploadFile_Type
+        teb1 = False
+        teb2 = False
+        oFile = New oFile_Type
+        Dim boveda As String = "reportes"
+        Dim cadena As String
+        If cProxy.usar Then
+            proxy()
+            Dim myProxy As New WebProxy(cProxy.servidor, cProxy.puerto)
+            myProxy.Credentials = cr
+            locatio.Proxy = myProxy
+        End If
+        aviso.Text = ""
+        Try
+            Bloqueo(False)
+            Application.DoEvents()
+            ocat = txtcompra.Text
+            MsgBox("El Generar el PDF puede llevar unos minutos espere por favor Orden de Compra: " & ocat, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Aviso")
+            If bandera_distribucion Then
+                aviso.Text = "Generando la base de datos a Garverix....."
+                Try
+                    locatio.generando_header(txtcompra.Text, txtbacko.Text, txtlocalidad.Text, txtprove.Text, _
+                   txtfecha.Text, txtFtrans.Text, txthtrans.Text, txtfactura.Text, txtcantidadT.Text, _
+                  txtcostoT.Text, txtcajast.Text, cliente, 1)
+                Catch ex As Exception
+                    aviso.Text = "Ocurrio un error al generar el Header "
+                End Try
+                teb1 = archivosdetallePDF(txtcompra.Text, cliente)
+                teb2 = acomodar(cliente, txtcompra.Text)
+                If teb1 And teb2 Then
+                    oFile = Leercontenidodearchivo(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                    If oFile.Status = True Then
+                        cadena = oFile.Contenido
+                        Try
+                            Do Until JalmeTroResult1.Status
+                                aviso.Text = "Subiendo la base de datos a Garverix..... Detalle"
+                                JalmeTroResult1 = locatio.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
+                            Loop
+                        Catch ex As Exception
+                            aviso.Text = "Fallo la operación al subir la base de datos a Garverix..... Detalle inténtelo nuevamente"
+                            MsgBox("Error conexion al subir el Detalle del PDF")
+                            If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                                Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                            End If
+                            Exit Sub
+                        End Try
+                    End If
+                    cadena = ""
+                    oFile = Leercontenidodearchivo(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db")
+                    If oFile.Status = True Then
+                        cadena = oFile.Contenido
+
+                        Try
+
+                            Do Until JalmeTroResult2.Status
+                                aviso.Text = "Subiendo la base de datos a Garverix..... Distribución"
+                                JalmeTroResult2 = locatio.UploadFile(cliente, password, "Tiendas Modelo", "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
+                            Loop
+                        Catch ex As Exception
+                            aviso.Text = "Falló la operación de subir la base de datos a Garverix..... Distribución inténtelo nuevamente"
+                            MsgBox("Error de conexion al subir la Distribucion del PDF")
+                            If System.IO.File.Exists(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                                Kill(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db")
+                            End If
+                            Exit Sub
+                        End Try
+                    End If
+                    If JalmeTroResult1.Status And JalmeTroResult2.Status Then
+                        aviso.Text = "Cargando la base de datos ...."
+                        aviso.Text = locatio.cargar(ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
+                        Try
+                            aviso.Text = locatio.cargar(ASN, "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
+                        Catch ex As Exception
+                            If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                                Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                            End If
+                            If System.IO.File.Exists(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                                Kill(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db")
+                            End If
+                            aviso.Text = "Falló la operacion al cargar la base de datos de Garverix"
+                            MsgBox("Error de conexion al cargar la BD")
+                            Exit Sub
+                        End Try
+                        If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                            Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                        End If
+                        If System.IO.File.Exists(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                            Kill(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db")
+                        End If
+                        aviso.Text = "Generando el reporte espere respuesta....."
+                        Try
+                            locatio.reportaso(txtcompra.Text, cliente, ASN, boveda)
+                        Catch ex As Exception
+                            If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                                Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                            End If
+                            If System.IO.File.Exists(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                                Kill(salvar & "distribucionc_" & txtcompra.Text & "_" & cliente & ".db")
+                            End If
+                            aviso.Text = "Error al mostrar el PDF...."
+                            MsgBox("Error mostrar el PDF")
+                            Exit Sub
+                        End Try
+                    End If
+                End If
+            Else
+                Try
+                    locatio.generando_header(txtcompra.Text, txtbacko.Text, txtlocalidad.Text, txtprove.Text, _
+                  txtfecha.Text, txtFtrans.Text, txthtrans.Text, txtfactura.Text, txtcantidadT.Text, _
+                  txtcostoT.Text, txtcajast.Text, cliente, 0)
+                Catch ex As Exception
+                    aviso.Text = "Ocurrió un error al generar el Header "
+                End Try
+
+                Dim fin As Integer = spread_detalle.Sheets(0).RowCount - 1
+                Dim i As Integer
+                FileOpen(1, salvar & "\" & "detalle_" & txtcompra.Text & "_" & cliente & ".db", OpenMode.Output)
+                aviso.Text = "Generando la base de datos a Garverix....."
+                For i = 0 To fin
+                    Application.DoEvents()
+                    cadena = generando_detalle1(txtcompra.Text, spread_detalle.Sheets(0).GetValue(i, 0), spread_detalle.Sheets(0).GetValue(i, 1), _
+                    spread_detalle.Sheets(0).GetValue(i, 2), spread_detalle.Sheets(0).GetValue(i, 3), spread_detalle.Sheets(0).GetValue(i, 4), i, cliente)
+                    PrintLine(1, cadena)
+                Next
+                FileClose(1)
+                oFile = Leercontenidodearchivo(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                If oFile.Status = True Then
+                    cadena = oFile.Contenido
+                    Try
+                        Do Until JalmeTroResult1.Status
+                            aviso.Text = "Subiendo la base de datos a Garverix..... Detalle"
+                            JalmeTroResult1 = locatio.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
+                        Loop
+                    Catch ex As Exception
+                        MsgBox("Error al subir el Detalle del PDF")
+                        aviso.Text = "Falló la operación de subir la base de datos a Garverix..... Detalle inténtelo nuevamente"
+                        If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                            Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                        End If
+                        Exit Sub
+                    End Try
+                End If
+                If JalmeTroResult1.Status Then
+                    aviso.Text = "Cargando la base de datos ...."
+                    Try
+                        aviso.Text = locatio.cargar(ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
+                    Catch ex As Exception
+                        aviso.Text = "Error al cargar la Base de Datos...."
+                        If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                            Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                        End If
+                        Exit Sub
+                    End Try
+                    If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
+                        Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
+                    End If
+
+                    aviso.Text = "Generando el reporte....."
+                    Try
+                        locatio.reportaso(txtcompra.Text, cliente, ASN, boveda)
+                    Catch ex As Exception
+                        MsgBox("Error al mostra el PDF")
+                        EscribirErr(ex.Message)
+                        Exit Sub
+                    End Try
+                End If
+            End If
+            Bloqueo(True)
+            Dim p As New Process
+            Dim url As String
+            url = "http://reportes.example/Reportes/" & txtcompra.Text & ".pdf"
+            aviso.Text = "Reporte generado con éxito..."
+            Process.Start(url)
+            linkReportaso.Text = url
+            linkReportaso.Visible = True
+            MsgBox("PDF generado con éxito", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Aviso")
+            p.Close()
+            p.Dispose()
+            cmdpdf.Enabled = False
+        Catch ex As Exception
+            aviso.Text = "No se pudo realizar la operación, inténtelo nuevamente por favor"
+            MsgBox("Error inesperado")
+            EscribirErr(ex.Message)
+        End Try
+    End Sub
+    Private Function acomodar(ByVal ncliente As String, ByVal oc As String) As String
+        Try
+            Dim iftotal, tiendas, j, w, i As Integer
+            Dim guardar As String
+            Dim valor As Boolean
+            Dim uno, tres As String
+            Dim cadena As String
+            iftotal = spread_distribucionc.Sheets(0).RowCount
+            j = 0
+            valor = formulas.valor(iftotal)
+            tiendas = formulas.NG(iftotal, valor) - 1
+            w = formulas.sobran(iftotal)
+            FileOpen(1, salvar & "\" & "distribucionc_" & txtcompra.Text & "_" & ncliente & ".db", OpenMode.Output)
+            If valor = True Then
+                For i = 0 To tiendas
+                    Application.DoEvents()
+                    guardar = generando_tienda(oc, spread_distribucionc.Sheets(0).GetValue(j, 0), spread_distribucionc.Sheets(0).GetValue(j, 1), spread_distribucionc.Sheets(0).GetValue(j + 1, 0), spread_distribucionc.Sheets(0).GetValue(j + 1, 1), _
+                    spread_distribucionc.Sheets(0).GetValue(j + 2, 0), spread_distribucionc.Sheets(0).GetValue(j + 2, 1), spread_distribucionc.Sheets(0).GetValue(j + 3, 0), spread_distribucionc.Sheets(0).GetValue(j + 3, 1), j, ncliente)
+                    j = j + 4
+                    PrintLine(1, guardar)
+                Next
+            Else
+                For i = 0 To tiendas
+                    Application.DoEvents()
+                    If i <> tiendas Then
+                        guardar = generando_tienda(oc, spread_distribucionc.Sheets(0).GetValue(j, 0), spread_distribucionc.Sheets(0).GetValue(j, 1), spread_distribucionc.Sheets(0).GetValue(j + 1, 0), spread_distribucionc.Sheets(0).GetValue(j + 1, 1), _
+                        spread_distribucionc.Sheets(0).GetValue(j + 2, 0), spread_distribucionc.Sheets(0).GetValue(j + 2, 1), spread_distribucionc.Sheets(0).GetValue(j + 3, 0), spread_distribucionc.Sheets(0).GetValue(j + 3, 1), j, ncliente)
+                        j = j + 4
+                        PrintLine(1, guardar)
+                    Else
+                        uno = ultimoT(w, 1, 0)
+                        cadena = "insert into tiendas (ID," & uno & ") " _
+                     & "values ('"
+                        tres = ultimoT(w, 2, j)
+
+                        cadena = cadena & oc & "','" & tres & "','" & ncliente & "')"
+                        PrintLine(1, cadena)
+                    End If
+                Next
+            End If
+            FileClose(1)
+            acomodar = True
+        Catch ex As Exception
+            FileClose(1)
+            aviso.Text = "Acomodar " & ex.Message
+            acomodar = False
+        End Try
+    End Function
+    Private Function ultimoT(ByVal valor As Integer, ByVal OPERA As Integer, ByVal INDICE As Integer) As String
+        Select Case valor
+            Case 1
+                If OPERA = 1 Then
+                    Return "Tienda,Cant_Tienda,clientes"
+                Else
+                    Return spread_distribucionc.Sheets(0).GetValue(INDICE, 0) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE, 1)
+                End If
+            Case 2
+                If OPERA = 1 Then
+                    Return "Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,clientes"
+                Else
+                    Return spread_distribucionc.Sheets(0).GetValue(INDICE, 0) & "','" & _
+                    spread_distribucionc.Sheets(0).GetValue(INDICE, 1) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 0) & "','" & _
+                    spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 1)
+
+                End If
+            Case 3
+                If OPERA = 1 Then
+                    Return "Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,Tienda2,Cant_Tienda2,clientes"
+                Else
+                    Return spread_distribucionc.Sheets(0).GetValue(INDICE, 0) & "','" & _
+                        spread_distribucionc.Sheets(0).GetValue(INDICE, 1) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 0) & "','" & _
+                        spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 1) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE + 2, 0) & "','" & _
+                        spread_distribucionc.Sheets(0).GetValue(INDICE + 2, 1)
+                End If
+        End Select
+    End Function
+
+End Class
