@@ -296,6 +296,17 @@ Module formulas
         FileClose(20)
     End Sub
 
+    ''' <summary>
+    ''' A value of appSettings in the program's config file, or omision when the key is absent.
+    ''' The file is opened directly: once a web service client exists, Mono may answer
+    ''' ConfigurationManager.AppSettings from another file.
+    ''' </summary>
+    Public Function Ajuste(ByVal clave As String, ByVal omision As String) As String
+        Dim elemento As System.Configuration.KeyValueConfigurationElement = System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings(clave)
+        If elemento Is Nothing Then Return omision
+        Return elemento.Value
+    End Function
+
     Public Sub proxy()
         ' Only the last Domain assignment takes effect, so the credential's domain always comes
         ' from cProxy.dominio.

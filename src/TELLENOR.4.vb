@@ -34,7 +34,7 @@ Partial Public Class TelleNor
         Dim aa As String
         Dim n_archivo As Integer
         Try
-            princ = Split(rutao, "\", -1)
+            princ = Split(rutao, System.IO.Path.DirectorySeparatorChar, -1)
             n_archivo = UBound(princ)
             rut1 = princ(n_archivo)
 
@@ -397,7 +397,7 @@ Partial Public Class TelleNor
                 ' A proxy is set up only when cProxy.usar is true. Otherwise the service uses the
                 ' default connection.
                 If CBool(cProxy.usar) Then
-                    proxy()
+                    formulas.proxy()
                     Dim wp As WebProxy = New WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                     wp.Credentials = cr
                     w.Proxy = wp

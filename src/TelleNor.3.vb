@@ -321,8 +321,8 @@ Partial Public Class TelleNor
                         conta = conta + 1
 
                         If cProxy.usar = True Then
-                            proxy()
-                            Dim myProxyObj As New System.Net.WebProxy(cProxy.servidor, cProxy.puerto)
+                            formulas.proxy()
+                            Dim myProxyObj As New System.Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             myProxyObj.Credentials = cr
                             objCliente.Proxy = myProxyObj
                         End If
@@ -377,8 +377,8 @@ Partial Public Class TelleNor
                     Do Until conta = 3
                         conta = conta + 1
                         If cProxy.usar = True Then
-                            proxy()
-                            Dim myProxyObj As New System.Net.WebProxy(cProxy.servidor, cProxy.puerto)
+                            formulas.proxy()
+                            Dim myProxyObj As New System.Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             myProxyObj.Credentials = cr
                             objCliente.Proxy = myProxyObj
                         End If

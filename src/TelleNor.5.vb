@@ -211,7 +211,7 @@ Partial Public Class TelleNor
                 Dim resp1 As New jalmetro.movera_type
                 Dim resp2 As New jalmetro.movera_type
                 If cProxy.usar Then
-                    proxy()
+                    formulas.proxy()
                     ' CInt throws when the port text is not numeric. The outer Catch then only
                     ' logs the error.
                     Dim miProxy As New Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
@@ -291,7 +291,7 @@ Partial Public Class TelleNor
 
                 Try
                     If cProxy.usar Then
-                        proxy()
+                        formulas.proxy()
                         Dim miProxy As New Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                         miProxy.Credentials = cr
                         objsocket2.Proxy = miProxy
@@ -527,7 +527,7 @@ Partial Public Class TelleNor
                     While Not resp_b.Status
                         aviso.Text = "Mandando el archivo a Garverix: " & nombrearchivo
                         If cProxy.usar Then
-                            proxy()
+                            formulas.proxy()
                             Dim miProxy As New Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             miProxy.Credentials = cr
                             objsocket.Proxy = miProxy

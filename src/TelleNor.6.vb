@@ -28,7 +28,7 @@ Partial Public Class TelleNor
                     Do While dato2.Status = False
                         aviso.Text = "Mandando el archivo a Garverix: " & nombrearchivo
                         If cProxy.usar Then
-                            proxy()
+                            formulas.proxy()
                             Dim oProxy As System.Net.WebProxy
                             oProxy = New System.Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             oProxy.Credentials = cr

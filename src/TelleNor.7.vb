@@ -19,8 +19,8 @@ Partial Public Class TelleNor
         Dim boveda As String = "reportes"
         Dim cadena As String
         If cProxy.usar Then
-            proxy()
-            Dim myProxy As New WebProxy(cProxy.servidor, cProxy.puerto)
+            formulas.proxy()
+            Dim myProxy As New WebProxy(cProxy.servidor, CInt(cProxy.puerto))
             myProxy.Credentials = cr
             locatio.Proxy = myProxy
         End If
@@ -68,7 +68,7 @@ Partial Public Class TelleNor
 
                             Do Until JalmeTroResult2.Status
                                 aviso.Text = "Subiendo la base de datos a Garverix..... Distribución"
-                                JalmeTroResult2 = locatio.UploadFile(cliente, password, "Tiendas Modelo", "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
+                                JalmeTroResult2 = locatio.UploadFile(cliente, password, ASN, "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
                             Loop
                         Catch ex As Exception
                             aviso.Text = "Falló la operación de subir la base de datos a Garverix..... Distribución inténtelo nuevamente"
@@ -182,7 +182,7 @@ Partial Public Class TelleNor
             Bloqueo(True)
             Dim p As New Process
             Dim url As String
-            url = "http://reportes.example/Reportes/" & txtcompra.Text & ".pdf"
+            url = formulas.Ajuste("FENDEVO.Reportes", "http://reportes.example/Reportes/") & txtcompra.Text & ".pdf"
             aviso.Text = "Reporte generado con éxito..."
             Process.Start(url)
             linkReportaso.Text = url

@@ -198,14 +198,5 @@ Partial Public Class TelleNor
         Public errorm As String
     End Class
 
-    Public Class proxy
-        Public usar As String
-        Public servidor As String
-        Public puerto As String
-        Public usuario As String
-        Public passs As String
-        Public dominio As String
-    End Class
-
 
 End Class

@@ -13,7 +13,7 @@ Namespace jalmetro
 
         Public Sub New()
             MyBase.New()
-            Me.Url = "http://servicios.example/WebServiceJalmetro/Servicevelnetro.asmx"
+            Me.Url = formulas.Ajuste("FENDEVO.jalmetro.Servicevelnetro", "http://servicios.example/WebServiceJalmetro/Servicevelnetro.asmx")
         End Sub
 
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/WebServiceJalmetro/Servicevelnetro/Valida", RequestNamespace:="http://tempuri.org/WebServiceJalmetro/Servicevelnetro", ResponseNamespace:="http://tempuri.org/WebServiceJalmetro/Servicevelnetro", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)> _

@@ -1,0 +1,124 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Opens the real main window beside the files the program reads (creden.ps in its startup
+''' folder), and answers the dialogs it shows: message boxes are read and closed, the Login
+''' dialog is handed to the test.
+''' </summary>
+Public Class Ventana
+    Implements IDisposable
+
+    Public Shared ReadOnly Inicio As String = Application.StartupPath
+    Public Shared ReadOnly Datos As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "garverix", "data"))
+    Public Shared ReadOnly Buzon As String = Path.Combine(Datos, "Almacenes Lanrotra")
+    Public Shared ReadOnly Salida As String = Path.Combine(Inicio, "TxtoutAG")
+    Public Shared ReadOnly Credenciales As String = Path.Combine(Inicio, "creden.ps")
+    Public Shared ReadOnly Errores As String = Path.Combine(Inicio, Format(Now, "ddMMyyyy") & ".err")
+
+    Public ReadOnly Forma As FENDEVO.TelleNor
+    Public ReadOnly Mensajes As New List(Of String)
+    Public AlLogin As Action(Of Form)
+    Private WithEvents reloj As New Timer With {.Interval = 50}
+
+    Public Sub New(ByVal linea As String, Optional ByVal alLogin As Action(Of Form) = Nothing)
+        If File.Exists(Credenciales) Then File.Delete(Credenciales)
+        If linea IsNot Nothing Then File.WriteAllText(Credenciales, linea & vbLf)
+        If File.Exists(Errores) Then File.Delete(Errores)
+        If Directory.Exists(Salida) Then Directory.Delete(Salida, True)
+        Me.AlLogin = alLogin
+        Forma = New FENDEVO.TelleNor
+        reloj.Start()
+        Forma.Show()
+        Application.DoEvents()
+    End Sub
+
+    Private Sub reloj_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles reloj.Tick
+        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+            If Not f.Visible OrElse TypeOf f Is FENDEVO.TelleNor Then Continue For
+            If TypeOf f Is FENDEVO.Login Then
+                AlLogin(f)
+            Else
+                Dim texto As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Mensajes.Add(If(texto Is Nothing, f.Text, CStr(texto.GetValue(f))))
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>A control or field of a form, found by its name.</summary>
+    Public Shared Function Parte(Of T)(ByVal objeto As Object, ByVal nombre As String) As T
+        Const Todo As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim propiedad As PropertyInfo = objeto.GetType().GetProperty(nombre, Todo)
+        If propiedad IsNot Nothing Then Return CType(propiedad.GetValue(objeto), T)
+        Return CType(objeto.GetType().GetField(nombre, Todo).GetValue(objeto), T)
+    End Function
+
+    Public Function Parte(Of T)(ByVal nombre As String) As T
+        Return Parte(Of T)(Forma, nombre)
+    End Function
+
+    Public Function Texto(ByVal nombre As String) As String
+        Return Parte(Of Control)(nombre).Text
+    End Function
+
+    Public Sub Pulsar(ByVal nombre As String)
+        Dim boton As Object = Parte(Of Object)(nombre)
+        boton.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Public Function Hoja(ByVal nombre As String) As FarPoint.Win.Spread.SheetView
+        Return Parte(Of FarPoint.Win.Spread.FpSpread)(nombre).Sheets(0)
+    End Function
+
+    ''' <summary>Types a value into a cell of a grid, as the user does.</summary>
+    Public Sub Escribir(ByVal nombre As String, ByVal fila As Integer, ByVal columna As Integer, ByVal valor As String)
+        Dim rejilla As DataGridView = CType(Parte(Of Control)(nombre).Controls(0), DataGridView)
+        rejilla.Rows(fila).Cells(columna).Value = valor
+    End Sub
+
+    ''' <summary>Imports an order file through Archivo > Importar and picks one order.</summary>
+    Public Sub Importar(ByVal archivo As String, Optional ByVal orden As String = Nothing)
+        Parte(Of OpenFileDialog)("OpenFileASN").FileName = archivo
+        Pulsar("MenuItem2")
+        If orden IsNot Nothing Then
+            Dim combo As ComboBox = Parte(Of ComboBox)("cbOC")
+            combo.SelectedIndex = -1
+            combo.SelectedItem = orden
+            Application.DoEvents()
+        End If
+    End Sub
+
+    Public Shared Function Regla(ByVal nombre As String, ParamArray argumentos() As Object) As Object
+        Return GetType(FENDEVO.TelleNor).Assembly.GetType("FENDEVO.formulas").GetMethod(nombre).Invoke(Nothing, argumentos)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        reloj.Stop()
+        If Not Forma.IsDisposed Then Forma.Dispose()
+        If File.Exists(Credenciales) Then File.Delete(Credenciales)
+    End Sub
+End Class
+
+''' <summary>An order file in the layout of ../shared/JOBS.md.</summary>
+Public Module Pedidos
+    Public Function Linea(ByVal oc As String, ByVal sku As String, ByVal estilo As String, ByVal cantidad As String, ByVal costo As String, ByVal tienda As String, ByVal porTienda As String) As String
+        Return String.Join(",", {oc, "", "", "15/03/2027", "", "", "123456", "45", "", sku, "", estilo, "", cantidad, "", "0", costo, CStr(Val(costo) * Val(cantidad)), "", "PAR", tienda, porTienda})
+    End Function
+
+    ''' <summary>Order 1001 is distributed to stores 5 and 7; order 2002 has no distribution.</summary>
+    Public Function Escribir(ByVal nombre As String, ParamArray lineas() As String) As String
+        Dim archivo As String = Path.Combine(Path.GetTempPath(), nombre)
+        If lineas.Length = 0 Then
+            lineas = {Linea("1001", "111", "EST111", "10", "12.5", "5", "6"), Linea("1001", "111", "EST111", "10", "12.5", "7", "4"),
+                      Linea("1001", "222", "EST222", "5", "20", "5", "3"), Linea("1001", "222", "EST222", "5", "20", "7", "2"),
+                      "1001,FAC1001",
+                      Linea("2002", "333", "EST333", "8", "10", "0", ""), Linea("2002", "444", "", "4", "5", "0", ""),
+                      "2002,FAC2002"}
+        End If
+        File.WriteAllLines(archivo, New String() {"OC,cabecera"}.Concat(lineas))
+        Return archivo
+    End Function
+End Module
