@@ -307,6 +307,18 @@ Module formulas
         Return elemento.Value
     End Function
 
+    ''' <summary>
+    ''' Opens an address in the browser. Mono's shell execute cannot open a URL on Linux, so there
+    ''' the address is handed to xdg-open.
+    ''' </summary>
+    Public Sub AbrirDireccion(ByVal url As String)
+        Try
+            Process.Start(url)
+        Catch ex As System.ComponentModel.Win32Exception
+            Process.Start("xdg-open", url)
+        End Try
+    End Sub
+
     Public Sub proxy()
         ' Only the last Domain assignment takes effect, so the credential's domain always comes
         ' from cProxy.dominio.

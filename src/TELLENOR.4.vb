@@ -134,6 +134,7 @@ Partial Public Class TelleNor
                         Return False
                     End If
                 Next
+                costoext()
 
                 txtcantidadT.Text = cantidad_total
                 txtcostoT.Text = CostoTextendido

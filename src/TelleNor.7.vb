@@ -184,7 +184,7 @@ Partial Public Class TelleNor
             Dim url As String
             url = formulas.Ajuste("FENDEVO.Reportes", "http://reportes.example/Reportes/") & txtcompra.Text & ".pdf"
             aviso.Text = "Reporte generado con éxito..."
-            Process.Start(url)
+            AbrirDireccion(url)
             linkReportaso.Text = url
             linkReportaso.Visible = True
             MsgBox("PDF generado con éxito", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Aviso")

@@ -90,7 +90,7 @@ Partial Public Class TelleNor
 
         Dim carpeta As String
         carpeta = linkReportaso.Text
-        System.Diagnostics.Process.Start(carpeta)
+        AbrirDireccion(carpeta)
         explorer.Close()
         explorer.Dispose()
         cmdpdf.Enabled = False

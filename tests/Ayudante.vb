@@ -30,9 +30,70 @@ Public Class Ventana
         Me.AlLogin = alLogin
         Forma = New FENDEVO.TelleNor
         reloj.Start()
-        Forma.Show()
+        Try
+            Forma.Show()
+        Catch ex As NullReferenceException When Forma.IsDisposed
+            ' Under Mono, a form that closes itself while loading ends Show this way.
+        End Try
         Application.DoEvents()
     End Sub
+
+    ''' <summary>Points the program's service setting at a port where nothing answers, until disposed.</summary>
+    Public Shared Function ServicioCaido() As IDisposable
+        Dim config As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
+        Dim original As String = File.ReadAllText(config)
+        File.WriteAllText(config, original.Replace("127.0.0.1:8080/WebService", "127.0.0.1:1/WebService"))
+        Return New Restaurar(Sub() File.WriteAllText(config, original))
+    End Function
+
+    Private Class Restaurar
+        Implements IDisposable
+        Private ReadOnly accion As Action
+        Public Sub New(ByVal accion As Action)
+            Me.accion = accion
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            accion()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' The file where the browser that xdg-open starts (set in BROWSER) writes each address it
+    ''' is asked to open.
+    ''' </summary>
+    Public Shared Function Navegador() As String
+        Dim abiertos As String = Path.Combine(Path.GetTempPath(), "abiertos.txt")
+        Dim guion As String = Path.Combine(Path.GetTempPath(), "navegador.sh")
+        File.WriteAllText(guion, "echo ""$1"" >> '" & abiertos & "'" & vbLf)
+        File.Delete(abiertos)
+        Environment.SetEnvironmentVariable("BROWSER", "sh " & guion)
+        Return abiertos
+    End Function
+
+    ''' <summary>The addresses opened, waiting a little for the browser to open as many as expected.</summary>
+    Public Shared Function Abiertos(ByVal archivo As String, ByVal cuantos As Integer) As String()
+        For intento As Integer = 1 To 50
+            If File.Exists(archivo) AndAlso File.ReadAllLines(archivo).Length >= cuantos Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return If(File.Exists(archivo), File.ReadAllLines(archivo), {})
+    End Function
+
+    ''' <summary>Imports the orders, then calculates and sends one of them.</summary>
+    Public Sub Enviar(ByVal orden As String)
+        Importar(Pedidos.Escribir("pedidos.csv"), orden)
+        Pulsar("cmdcalcular")
+        Pulsar("cmdenviar")
+    End Sub
+
+    ''' <summary>Fills and accepts the Login dialog.</summary>
+    Public Shared Function Entrar(ByVal usuario As String, ByVal clave As String) As Action(Of Form)
+        Return Sub(f)
+                   Parte(Of TextBox)(f, "txtusuario").Text = usuario
+                   Parte(Of TextBox)(f, "txtpassword").Text = clave
+                   Parte(Of Button)(f, "cmdaceptar").PerformClick()
+               End Sub
+    End Function
 
     Private Sub reloj_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles reloj.Tick
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
@@ -40,8 +101,9 @@ Public Class Ventana
             If TypeOf f Is FENDEVO.Login Then
                 AlLogin(f)
             Else
+                ' Message boxes are read; other dialogs (the file dialog) are only closed.
                 Dim texto As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Mensajes.Add(If(texto Is Nothing, f.Text, CStr(texto.GetValue(f))))
+                If texto IsNot Nothing Then Mensajes.Add(CStr(texto.GetValue(f)))
                 f.Close()
             End If
         Next

@@ -53,7 +53,7 @@ Module Programa
             ctx.Response.Close()
             Return
         End If
-        Dim sobre As XDocument = XDocument.Load(ctx.Request.InputStream)
+        Dim sobre As XDocument = XDocument.Load(ctx.Request.InputStream, LoadOptions.PreserveWhitespace)
         Dim op As XElement = sobre.Root.Element(XName.Get("Body", SoapNs)).Elements().First()
         Dim p = Function(nombre As String) CStr(op.Element(XName.Get(nombre, Ns)))
         Dim resultado As Object() = Nothing
