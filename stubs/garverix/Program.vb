@@ -86,7 +86,7 @@ Module Programa
                     cmd.ExecuteNonQuery()
                 End Using
             Case "cargar"
-                resultado = {Campo("cargarResult", Cargar(Buzon(p("buzon"), p("carpeta"), p("nombrearchivo"))))}
+                resultado = {Campo("cargarResult", Cargar(Buzon(p("buzon"), p("carpeta"), p("nombrearchivo")), p("Oc"), p("cliente")))}
             Case "reportaso"
                 Reporte(p("oc"), p("ncliente"))
             Case Else
@@ -156,12 +156,23 @@ Module Programa
         Return cn
     End Function
 
-    ''' <summary>Runs each line of the uploaded file, the client's own INSERT statements, in one transaction.</summary>
-    Private Function Cargar(archivo As String) As String
+    ''' <summary>
+    ''' Runs each line of the uploaded file, the client's own INSERT statements, in one transaction,
+    ''' after removing the rows that an earlier load of the same order left in that table.
+    ''' </summary>
+    Private Function Cargar(archivo As String, oc As String, cliente As String) As String
         Try
             Using cn As SqliteConnection = Base(), tx As SqliteTransaction = cn.BeginTransaction()
                 Dim filas As Integer = 0
-                For Each linea As String In File.ReadAllLines(archivo)
+                Dim lineas As String() = File.ReadAllLines(archivo)
+                Dim tabla As String = If(lineas.Length > 0 AndAlso lineas(0).ToLower().Contains("into tiendas"), "tiendas", "detalle")
+                Dim borrar As SqliteCommand = cn.CreateCommand()
+                borrar.Transaction = tx
+                borrar.CommandText = "DELETE FROM " & tabla & " WHERE id = @oc AND " & If(tabla = "tiendas", "clientes", "cliente") & " = @cliente"
+                borrar.Parameters.AddWithValue("@oc", If(oc, ""))
+                borrar.Parameters.AddWithValue("@cliente", If(cliente, ""))
+                borrar.ExecuteNonQuery()
+                For Each linea As String In lineas
                     If linea.Trim() = "" Then Continue For
                     Dim cmd As SqliteCommand = cn.CreateCommand()
                     cmd.Transaction = tx
