@@ -43,6 +43,8 @@ Namespace Global.FarPoint.Win.Spread
         Private Sub Copiar()
             If iniciando OrElse hoja Is Nothing Then Return
             copiando = True
+            If hoja.DefaultStyle.Font IsNot Nothing Then rejilla.Font = hoja.DefaultStyle.Font
+            If hoja.ColumnHeader.DefaultStyle.Font IsNot Nothing Then rejilla.ColumnHeadersDefaultCellStyle.Font = hoja.ColumnHeader.DefaultStyle.Font
             rejilla.ColumnCount = hoja.ColumnCount
             For c As Integer = 0 To hoja.ColumnCount - 1
                 Dim origen As Column = hoja.Columns(c)
@@ -52,6 +54,7 @@ Namespace Global.FarPoint.Win.Spread
                 destino.ReadOnly = origen.Locked
                 destino.SortMode = DataGridViewColumnSortMode.NotSortable
                 If origen.Width > 0 Then destino.Width = CInt(origen.Width)
+                If origen.Font IsNot Nothing Then destino.DefaultCellStyle.Font = origen.Font
             Next
             If hoja.ColumnCount > 0 Then
                 rejilla.RowCount = hoja.RowCount
