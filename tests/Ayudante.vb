@@ -160,7 +160,13 @@ Public Class Ventana
     Public Sub Dispose() Implements IDisposable.Dispose
         reloj.Stop()
         If Not Forma.IsDisposed Then Forma.Dispose()
-        If File.Exists(Credenciales) Then File.Delete(Credenciales)
+        ' The program's startup folder here is the test host's: leave nothing behind in it.
+        For Each archivo As String In {Credenciales, Errores}
+            If File.Exists(archivo) Then File.Delete(archivo)
+        Next
+        For Each carpeta As String In {Salida, Path.Combine(Inicio, "temp")}
+            If Directory.Exists(carpeta) Then Directory.Delete(carpeta, True)
+        Next
     End Sub
 End Class
 

@@ -4,26 +4,17 @@ Namespace Global.FarPoint.Win.Spread
 
     Public Enum ScrollBarPolicy
         AsNeeded
-        Always
-        Never
     End Enum
 
     Public Enum CellHorizontalAlignment
-        General
-        Left
         Center
-        Right
     End Enum
 
     Public Enum CellVerticalAlignment
-        General
-        Top
         Center
-        Bottom
     End Enum
 
     Public Enum SelectionStyles
-        None
         SelectionColors
     End Enum
 
@@ -212,8 +203,6 @@ End Namespace
 
 Namespace Global.FarPoint.Win.Spread.Model
     Public Enum SelectionPolicy
-        [Single]
-        Range
         MultiRange
     End Enum
 End Namespace
