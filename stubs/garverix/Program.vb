@@ -86,13 +86,13 @@ Module Programa
                     cmd.ExecuteNonQuery()
                 End Using
             Case "cargar"
-                resultado = {Campo("cargarResult", Cargar(Buzon(p("buzon"), p("carpeta"), p("nombrearchivo")), p("Oc"), p("cliente")))}
+                resultado = {Cargar(Buzon(p("buzon"), p("carpeta"), p("nombrearchivo")), p("Oc"), p("cliente"))}
             Case "reportaso"
                 Reporte(p("oc"), p("ncliente"))
             Case Else
                 Throw New InvalidOperationException("Operacion desconocida: " & op.Name.LocalName)
         End Select
-        If resultado IsNot Nothing AndAlso op.Name.LocalName <> "cargar" Then
+        If resultado IsNot Nothing Then
             resultado = {New XElement(XName.Get(op.Name.LocalName & "Result", Ns), resultado)}
         End If
         Responder(ctx, 200, New XElement(XName.Get(op.Name.LocalName & "Response", Ns), resultado))
@@ -105,7 +105,7 @@ Module Programa
     Private Sub Responder(ctx As HttpListenerContext, estado As Integer, contenido As XElement)
         Dim sobre As New XDocument(New XElement(XName.Get("Envelope", SoapNs),
             New XAttribute(XNamespace.Xmlns + "soap", SoapNs), New XElement(XName.Get("Body", SoapNs), contenido)))
-        Dim bytes As Byte() = New UTF8Encoding(False).GetBytes(sobre.Declaration?.ToString() & sobre.ToString(SaveOptions.DisableFormatting))
+        Dim bytes As Byte() = New UTF8Encoding(False).GetBytes(sobre.ToString(SaveOptions.DisableFormatting))
         ctx.Response.StatusCode = estado
         ctx.Response.ContentType = "text/xml; charset=utf-8"
         ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
