@@ -141,6 +141,14 @@ Public Class Ventana
         rejilla.Rows(fila).Cells(columna).Value = valor
     End Sub
 
+    ''' <summary>Presses the mouse on a cell of a grid, as a click does.</summary>
+    Public Sub Clic(ByVal nombre As String, ByVal fila As Integer, ByVal columna As Integer)
+        Dim rejilla As DataGridView = CType(Parte(Of Control)(nombre).Controls(0), DataGridView)
+        Dim celda As Rectangle = rejilla.GetCellDisplayRectangle(columna, fila, False)
+        rejilla.GetType().GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(rejilla, {New MouseEventArgs(MouseButtons.Left, 1, celda.X + 2, celda.Y + 2, 0)})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Imports an order file through Archivo > Importar and picks one order.</summary>
     Public Sub Importar(ByVal archivo As String, Optional ByVal orden As String = Nothing)
         Parte(Of OpenFileDialog)("OpenFileASN").FileName = archivo

@@ -116,6 +116,20 @@ Public Class TelleNorTests
     End Sub
 
     <Fact>
+    Public Sub Job07_UnClicEnLasCantidadesPideCalcularOtraVez()
+        Using v As New Ventana(Cliente)
+            v.Enviar("1001")
+            For Each rejilla As String In {"spread_distribucion", "spread_detalle"}
+                v.Clic(rejilla, 0, 2)
+                Assert.False(v.Parte(Of Button)("cmdenviar").Enabled)
+                Assert.False(v.Parte(Of Button)("cmdpdf").Enabled)
+                v.Pulsar("cmdcalcular")
+                Assert.True(v.Parte(Of Button)("cmdenviar").Enabled)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Job07_RechazaCantidadesQueNoCuadran()
         Using v As New Ventana(Cliente)
             v.Importar(Pedidos.Escribir("pedidos.csv"), "1001")

@@ -90,6 +90,11 @@ Namespace Global.FarPoint.Win.Spread
             RaiseEvent CellClick(Me, New CellClickEventArgs(e.RowIndex, e.ColumnIndex))
         End Sub
 
+        ' Under Mono a click alone does not give the grid the focus.
+        Private Sub rejilla_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles rejilla.MouseDown
+            rejilla.Focus()
+        End Sub
+
         Private Sub rejilla_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles rejilla.GotFocus
             OnGotFocus(e)
         End Sub
