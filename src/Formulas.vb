@@ -85,8 +85,11 @@ Module formulas
     Public Function buscandoUP(ByVal pruta As String) As String
         If System.IO.File.Exists(pruta) Then
             FileOpen(1, pruta, OpenMode.Input)
-            buscandoUP = LineInput(1)
-            FileClose(1)
+            Try
+                buscandoUP = LineInput(1)
+            Finally
+                FileClose(1)
+            End Try
         Else
             buscandoUP = ""
         End If
@@ -262,7 +265,7 @@ Module formulas
     ''' <summary>
     ''' Doubling single quotes keeps each value inside its SQL string literal.
     ''' </summary>
-    Private Function EscaparSql(ByVal texto As String) As String
+    Public Function EscaparSql(ByVal texto As String) As String
         EscaparSql = Replace(texto, "'", "''")
     End Function
 

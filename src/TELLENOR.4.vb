@@ -38,8 +38,9 @@ Partial Public Class TelleNor
             n_archivo = UBound(princ)
             rut1 = princ(n_archivo)
 
-            ' The output name is the text before the first dot. For example "ABC.123.csv" becomes
-            ' temp\ABC.txt, whatever the original extension.
+            ' The output name is the text before the first dot, or the whole name when it has none.
+            ' For example "ABC.123.csv" becomes temp\ABC.txt, whatever the original extension.
+            base_arc = {rut1}
             If InStr(rut1, ".") <> 0 Then
                 base_arc = Split(rut1, ".", -1)
             End If
@@ -60,6 +61,7 @@ Partial Public Class TelleNor
             FileClose(11)
         Catch ex As Exception
             MsgBox(ex.Message & " v " & ex.Source)
+            rutf = ""
         End Try
         Return rutf
     End Function

@@ -117,7 +117,7 @@ Partial Public Class TelleNor
                     End If
 
 
-                    If res(20) <> 0 And res(20) <> "" Then
+                    If res(20) <> "" AndAlso res(20) <> 0 Then
 
                         bandera_distribucion = True
                         txtcajast.Enabled = False
@@ -370,11 +370,9 @@ Partial Public Class TelleNor
                     cProxy.dominio = sArray(7)
 
                 End If
-                ' This Try encloses the whole loop, so the first exception leaves it and
-                ' validation is attempted only once.
-                Try
-
-                    Do Until conta = 3
+                ' As above, up to three attempts, each failure keeping its message.
+                Do Until conta = 3
+                    Try
                         conta = conta + 1
                         If cProxy.usar = True Then
                             formulas.proxy()
@@ -385,11 +383,11 @@ Partial Public Class TelleNor
                         objresul = objCliente.Valida(usuario, password, "")
                         conta = 3
                         mistrqings = ""
-                    Loop
-                Catch ex As Exception
-                    MsgBox("Error de conexion con garverix ....")
-                    mistrqings = ex.Message
-                End Try
+                    Catch ex As Exception
+                        MsgBox("Error de conexion con garverix ....")
+                        mistrqings = ex.Message
+                    End Try
+                Loop
                 If mistrqings <> "" Then
                     EscribirErr("Error de conexion con garverix ...." & mistrqings)
                     Me.Close()
@@ -464,7 +462,7 @@ Partial Public Class TelleNor
                 Loop
 
                 FileClose(1)
-                cbOC.SelectedIndex = 0
+                If cbOC.Items.Count > 0 Then cbOC.SelectedIndex = 0
             Else
                 aviso.Text = "No existen ordenes de compra"
                 cmdenviar.Enabled = False

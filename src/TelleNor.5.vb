@@ -114,7 +114,6 @@ Partial Public Class TelleNor
                     End If
                     '------acumular la cantidad de cajas-----------
                     cantcajas = spread_distribucion.Sheets(0).GetText(x, 3)
-                    cajastienda = Formato(cajastienda, 7, 0)
                     sku = spread_distribucion.Sheets(0).GetText(x, 0)
                     sku = Formato(sku, 9, 0)
                     ' A D line is written only for rows that exist in spread_distribucionc, so D
@@ -133,6 +132,7 @@ Partial Public Class TelleNor
                             CERRAR_TODO()
                             Exit Function
                         End If
+                        cajastienda = Formato(cajastienda, 7, 0)
                         spread3 = Trim(spread_distribucionc.Sheets(0).GetText(x, 0))
                         cadenad = NoOCc & "," & Backorder & "," & spread3 & "," & cajastienda
                         PrintLine(5, cadenad)
@@ -522,9 +522,13 @@ Partial Public Class TelleNor
                 Dim archivoenjson As String
                 archivoenjson = leercontenidodelArchivos.Contenido
                 Try
-                    ' Repeats the upload until the service reports success. Only an exception ends
-                    ' the loop early, and the proxy is rebuilt on every attempt.
+                    ' Repeats the upload until the service reports success, at most three times; a
+                    ' third failed status ends it as an exception does. The proxy is rebuilt on
+                    ' every attempt.
+                    Dim intentos As Integer = 0
                     While Not resp_b.Status
+                        If intentos = 3 Then Throw New Exception(resp_b.DescErr)
+                        intentos = intentos + 1
                         aviso.Text = "Mandando el archivo a Garverix: " & nombrearchivo
                         If cProxy.usar Then
                             formulas.proxy()
@@ -549,6 +553,8 @@ Partial Public Class TelleNor
                     Return False
                 End Try
             End If
+            ' A file that could not be read was not uploaded, and stays in salvar for borrarcuandoE.
+            If Not resp_b.Status Then Return False
             ' Reached after a successful upload. The file leaves salvar so that borrarcuandoE
             ' later finds it in Respal.
             If File.Exists(salvar & nombrearchivo) Then

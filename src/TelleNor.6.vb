@@ -25,7 +25,10 @@ Partial Public Class TelleNor
                 contenidobytes = oFile.Contenido
                 'MANDANDO EL ARCHIVO A GARVERIX
                 Try
+                    Dim intentos As Integer = 0
                     Do While dato2.Status = False
+                        If intentos = 3 Then Throw New Exception(dato2.DescErr)
+                        intentos = intentos + 1
                         aviso.Text = "Mandando el archivo a Garverix: " & nombrearchivo
                         If cProxy.usar Then
                             formulas.proxy()
@@ -53,7 +56,7 @@ Partial Public Class TelleNor
                 End If
 
             End If
-            Return True
+            Return dato2.Status
 
         Catch ex As Exception
             Return False
@@ -70,7 +73,7 @@ Partial Public Class TelleNor
             FileSystem.FileClose(1)
             Return MiNomArch
         Catch ex As Exception
-
+            FileSystem.FileClose(1)
         End Try
 
     End Function
@@ -284,15 +287,15 @@ Partial Public Class TelleNor
                             Dim ultimos As String
                             Dim lp As String
                             ultimos = ultimo(sobrantes, 1, 0)
-                            lp = "insert into detalle (id,SKU,estilo,Cant_SKU,Costo_Unitario,Costo_Extendido," & ultimos & ") VALUES ('" & ordenc & _
-                            "','" & spread_detalle.Sheets(0).GetValue(i, 0) & "','" & _
-                            spread_detalle.Sheets(0).GetValue(i, 1) & "','" & _
-                            spread_detalle.Sheets(0).GetValue(i, 2) & "','" & _
-                            spread_detalle.Sheets(0).GetValue(i, 3) & "','" & _
-                            spread_detalle.Sheets(0).GetValue(i, 4) & "','"
+                            lp = "insert into detalle (id,SKU,estilo,Cant_SKU,Costo_Unitario,Costo_Extendido," & ultimos & ") VALUES ('" & EscaparSql(ordenc) & _
+                            "','" & EscaparSql(spread_detalle.Sheets(0).GetValue(i, 0)) & "','" & _
+                            EscaparSql(spread_detalle.Sheets(0).GetValue(i, 1)) & "','" & _
+                            EscaparSql(spread_detalle.Sheets(0).GetValue(i, 2)) & "','" & _
+                            EscaparSql(spread_detalle.Sheets(0).GetValue(i, 3)) & "','" & _
+                            EscaparSql(spread_detalle.Sheets(0).GetValue(i, 4)) & "','"
 
                             ultimos = ultimo(sobrantes, 2, canttienda)
-                            lp = lp & ultimos & "','" & vcliente & "')"
+                            lp = lp & ultimos & "','" & EscaparSql(vcliente) & "')"
                             PrintLine(1, lp)
 
                             If i < lod Then
@@ -348,24 +351,24 @@ Partial Public Class TelleNor
                 If OPERA = 1 Then
                     Return "Tienda,Cant_Tienda,cliente"
                 Else
-                    Return spread_distribucion.Sheets(0).GetValue(INDICE, 1) & "','" & spread_distribucion.Sheets(0).GetValue(INDICE, 2)
+                    Return EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE, 1)) & "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE, 2))
                 End If
 
             Case 2
                 If OPERA = 1 Then
                     Return "Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,cliente"
                 Else
-                    Return spread_distribucion.Sheets(0).GetValue(INDICE, 1) & "','" & spread_distribucion.Sheets(0).GetValue(INDICE, 2) & _
-                  "','" & spread_distribucion.Sheets(0).GetValue(INDICE + 1, 1) & "','" & spread_distribucion.Sheets(0).GetValue(INDICE + 1, 2)
+                    Return EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE, 1)) & "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE, 2)) & _
+                  "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE + 1, 1)) & "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE + 1, 2))
                 End If
 
             Case 3
                 If OPERA = 1 Then
                     Return "Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,Tienda2,Cant_Tienda2,cliente"
                 Else
-                    Return spread_distribucion.Sheets(0).GetValue(INDICE, 1) & "','" & spread_distribucion.Sheets(0).GetValue(INDICE, 2) & _
-                  "','" & spread_distribucion.Sheets(0).GetValue(INDICE + 1, 1) & "','" & spread_distribucion.Sheets(0).GetValue(INDICE + 1, 2) & _
-                  "','" & spread_distribucion.Sheets(0).GetValue(INDICE + 2, 1) & "','" & spread_distribucion.Sheets(0).GetValue(INDICE + 2, 2)
+                    Return EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE, 1)) & "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE, 2)) & _
+                  "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE + 1, 1)) & "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE + 1, 2)) & _
+                  "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE + 2, 1)) & "','" & EscaparSql(spread_distribucion.Sheets(0).GetValue(INDICE + 2, 2))
                 End If
 
             Case Else

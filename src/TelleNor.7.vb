@@ -38,6 +38,7 @@ Partial Public Class TelleNor
                   txtcostoT.Text, txtcajast.Text, cliente, 1)
                 Catch ex As Exception
                     aviso.Text = "Ocurrio un error al generar el Header "
+                    Exit Sub
                 End Try
                 teb1 = archivosdetallePDF(txtcompra.Text, cliente)
                 teb2 = acomodar(cliente, txtcompra.Text)
@@ -46,7 +47,10 @@ Partial Public Class TelleNor
                     If oFile.Status = True Then
                         cadena = oFile.Contenido
                         Try
+                            Dim intentos As Integer = 0
                             Do Until JalmeTroResult1.Status
+                                If intentos = 3 Then Throw New Exception(JalmeTroResult1.DescErr)
+                                intentos = intentos + 1
                                 aviso.Text = "Subiendo la base de datos a Garverix..... Detalle"
                                 JalmeTroResult1 = locatio.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
                             Loop
@@ -66,7 +70,10 @@ Partial Public Class TelleNor
 
                         Try
 
+                            Dim intentos As Integer = 0
                             Do Until JalmeTroResult2.Status
+                                If intentos = 3 Then Throw New Exception(JalmeTroResult2.DescErr)
+                                intentos = intentos + 1
                                 aviso.Text = "Subiendo la base de datos a Garverix..... Distribución"
                                 JalmeTroResult2 = locatio.UploadFile(cliente, password, ASN, "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
                             Loop
@@ -115,6 +122,7 @@ Partial Public Class TelleNor
                             MsgBox("Error mostrar el PDF")
                             Exit Sub
                         End Try
+                        seguir = True
                     End If
                 End If
             Else
@@ -124,6 +132,7 @@ Partial Public Class TelleNor
                   txtcostoT.Text, txtcajast.Text, cliente, 0)
                 Catch ex As Exception
                     aviso.Text = "Ocurrió un error al generar el Header "
+                    Exit Sub
                 End Try
 
                 Dim fin As Integer = spread_detalle.Sheets(0).RowCount - 1
@@ -141,7 +150,10 @@ Partial Public Class TelleNor
                 If oFile.Status = True Then
                     cadena = oFile.Contenido
                     Try
+                        Dim intentos As Integer = 0
                         Do Until JalmeTroResult1.Status
+                            If intentos = 3 Then Throw New Exception(JalmeTroResult1.DescErr)
+                            intentos = intentos + 1
                             aviso.Text = "Subiendo la base de datos a Garverix..... Detalle"
                             JalmeTroResult1 = locatio.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
                         Loop
@@ -177,8 +189,10 @@ Partial Public Class TelleNor
                         EscribirErr(ex.Message)
                         Exit Sub
                     End Try
+                    seguir = True
                 End If
             End If
+            If Not seguir Then Exit Sub
             Bloqueo(True)
             Dim p As New Process
             Dim url As String
@@ -192,9 +206,12 @@ Partial Public Class TelleNor
             p.Dispose()
             cmdpdf.Enabled = False
         Catch ex As Exception
+            FileClose(1)
             aviso.Text = "No se pudo realizar la operación, inténtelo nuevamente por favor"
             MsgBox("Error inesperado")
             EscribirErr(ex.Message)
+        Finally
+            Bloqueo(True)
         End Try
     End Sub
     Private Function acomodar(ByVal ncliente As String, ByVal oc As String) As String
@@ -232,7 +249,7 @@ Partial Public Class TelleNor
                      & "values ('"
                         tres = ultimoT(w, 2, j)
 
-                        cadena = cadena & oc & "','" & tres & "','" & ncliente & "')"
+                        cadena = cadena & EscaparSql(oc) & "','" & tres & "','" & EscaparSql(ncliente) & "')"
                         PrintLine(1, cadena)
                     End If
                 Next
@@ -251,25 +268,25 @@ Partial Public Class TelleNor
                 If OPERA = 1 Then
                     Return "Tienda,Cant_Tienda,clientes"
                 Else
-                    Return spread_distribucionc.Sheets(0).GetValue(INDICE, 0) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE, 1)
+                    Return EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE, 0)) & "','" & EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE, 1))
                 End If
             Case 2
                 If OPERA = 1 Then
                     Return "Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,clientes"
                 Else
-                    Return spread_distribucionc.Sheets(0).GetValue(INDICE, 0) & "','" & _
-                    spread_distribucionc.Sheets(0).GetValue(INDICE, 1) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 0) & "','" & _
-                    spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 1)
+                    Return EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE, 0)) & "','" & _
+                    EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE, 1)) & "','" & EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 0)) & "','" & _
+                    EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 1))
 
                 End If
             Case 3
                 If OPERA = 1 Then
                     Return "Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,Tienda2,Cant_Tienda2,clientes"
                 Else
-                    Return spread_distribucionc.Sheets(0).GetValue(INDICE, 0) & "','" & _
-                        spread_distribucionc.Sheets(0).GetValue(INDICE, 1) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 0) & "','" & _
-                        spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 1) & "','" & spread_distribucionc.Sheets(0).GetValue(INDICE + 2, 0) & "','" & _
-                        spread_distribucionc.Sheets(0).GetValue(INDICE + 2, 1)
+                    Return EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE, 0)) & "','" & _
+                        EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE, 1)) & "','" & EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 0)) & "','" & _
+                        EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE + 1, 1)) & "','" & EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE + 2, 0)) & "','" & _
+                        EscaparSql(spread_distribucionc.Sheets(0).GetValue(INDICE + 2, 1))
                 End If
         End Select
     End Function

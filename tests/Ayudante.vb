@@ -24,7 +24,7 @@ Public Class Ventana
 
     Public Sub New(ByVal linea As String, Optional ByVal alLogin As Action(Of Form) = Nothing)
         If File.Exists(Credenciales) Then File.Delete(Credenciales)
-        If linea IsNot Nothing Then File.WriteAllText(Credenciales, linea & vbLf)
+        If linea IsNot Nothing Then File.WriteAllText(Credenciales, If(linea = "", "", linea & vbLf))
         If File.Exists(Errores) Then File.Delete(Errores)
         If Directory.Exists(Salida) Then Directory.Delete(Salida, True)
         Me.AlLogin = alLogin

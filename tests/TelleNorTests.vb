@@ -40,6 +40,11 @@ Public Class TelleNorTests
             Assert.Contains("Verifique usuario y/o Password", v.Mensajes)
             Assert.False(File.Exists(Path.Combine(Ventana.Salida, "A002002A.CSV")))
         End Using
+        ' An empty creden.ps is reported and left closed, so an order file can still be imported.
+        Using v As New Ventana("")
+            v.Importar(Pedidos.Escribir("pedidos.csv"))
+            Assert.Equal({"1001", "2002"}, v.Parte(Of ComboBox)("cbOC").Items.Cast(Of String))
+        End Using
     End Sub
 
     <Fact>
@@ -99,6 +104,10 @@ Public Class TelleNorTests
             Assert.Equal(2, v.Hoja("spread_detalle").RowCount)
             Assert.False(v.Parte(Of Control)("spread_distribucion").Visible)
             Assert.Equal("La cantidad máxima para esta orden de compra es: 13", v.Texto("aviso"))
+
+            ' An empty store field means no distribution, as 0 does.
+            v.Importar(Pedidos.Escribir("sintienda.csv", Linea("4004", "555", "E555", "6", "10", "", "")), "4004")
+            Assert.Equal({"6", "60"}, {"txtcantidadT", "txtcostoT"}.Select(AddressOf v.Texto))
         End Using
     End Sub
 
@@ -176,7 +185,7 @@ Public Class EnvioTests
                       "0000001001,00,00045,EST222         ,000000222,0000005,0000000000020.00,00000000000100.00"},
                      {"0000001001,00,00005,000000111,0000006", "0000001001,00,00007,000000111,0000004",
                       "0000001001,00,00005,000000222,0000003", "0000001001,00,00007,000000222,0000002"},
-                     {"0000001001,00,5,1", "0000001001,00,7,1"},
+                     {"0000001001,00,5,0000001", "0000001001,00,7,0000001"},
                      {"", "", "", ""})
             Assert.True(File.Exists(Path.Combine(Ventana.Buzon, "A001001A.CSV")))
             Dim cobro As String = Directory.GetFiles(Path.Combine(Ventana.Buzon, "cobro"), "*_1234_1001.txt").OrderBy(AddressOf File.GetLastWriteTime).Last()
@@ -254,6 +263,41 @@ Public Class EnvioTests
                 Assert.Equal("PDF generado con éxito", v.Mensajes.Last())
             Next
             Assert.Equal({"http://127.0.0.1:8080/Reportes/1001.pdf", "http://127.0.0.1:8080/Reportes/2002.pdf"}, Ventana.Abiertos(abiertos, 2))
+
+            ' A quote in a style stays inside its value in the report's data.
+            v.Importar(Pedidos.Escribir("comilla.csv", Linea("5005", "111", "KID'S", "10", "12.5", "5", "6"), Linea("5005", "111", "KID'S", "10", "12.5", "7", "4"), "5005,FAC5005"), "5005")
+            v.Pulsar("cmdcalcular")
+            v.Pulsar("cmdenviar")
+            v.Pulsar("cmdpdf")
+            Assert.Contains("(111  KID'S  10  12.5  125  5  6  7  4)", File.ReadAllText(Path.Combine(Ventana.Datos, "Reportes", "5005.pdf")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job09_UnPdfFallidoLoDiceYDejaLaVentanaLista()
+        Using v As New Ventana(Cliente)
+            v.Enviar("1001")
+            Dim bloqueo As String = Path.Combine(Ventana.Salida, "detalle_1001_1234.db")
+            Directory.CreateDirectory(bloqueo)
+            v.Pulsar("cmdpdf")
+            Directory.Delete(bloqueo)
+            Assert.StartsWith("Error en el módulo Archivo Detalle PDF", v.Texto("aviso"))
+            Assert.DoesNotContain("PDF generado con éxito", v.Mensajes)
+
+            v.Enviar("2002")
+            Using caido = Ventana.ServicioCaido()
+                v.Pulsar("cmdpdf")
+            End Using
+            Assert.Equal("Ocurrió un error al generar el Header ", v.Texto("aviso"))
+            Assert.True(v.Parte(Of ComboBox)("cbOC").Enabled)
+
+            ' The service keeps refusing the upload after a wrong password: three tries, then an error.
+            v.AlLogin = Ventana.Entrar("1234", "malo")
+            v.Pulsar("MenuItem4")
+            v.Pulsar("cmdpdf")
+            Assert.Equal("Error al subir el Detalle del PDF", v.Mensajes.Last())
+            Assert.True(v.Parte(Of ComboBox)("cbOC").Enabled)
+            Assert.DoesNotContain("PDF generado con éxito", v.Mensajes)
         End Using
     End Sub
 
