@@ -79,9 +79,9 @@ Public Class Ventana
         Return If(File.Exists(archivo), File.ReadAllLines(archivo), {})
     End Function
 
-    ''' <summary>Imports the orders, then calculates and sends one of them.</summary>
-    Public Sub Enviar(ByVal orden As String)
-        Importar(Pedidos.Escribir("pedidos.csv"), orden)
+    ''' <summary>Imports the orders (by default those of Pedidos), then calculates and sends one of them.</summary>
+    Public Sub Enviar(ByVal orden As String, Optional ByVal archivo As String = Nothing)
+        Importar(If(archivo, Pedidos.Escribir("pedidos.csv")), orden)
         Pulsar("cmdcalcular")
         Pulsar("cmdenviar")
     End Sub

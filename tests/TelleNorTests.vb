@@ -265,9 +265,7 @@ Public Class EnvioTests
             Assert.Equal({"http://127.0.0.1:8080/Reportes/1001.pdf", "http://127.0.0.1:8080/Reportes/2002.pdf"}, Ventana.Abiertos(abiertos, 2))
 
             ' A quote in a style stays inside its value in the report's data.
-            v.Importar(Pedidos.Escribir("comilla.csv", Linea("5005", "111", "KID'S", "10", "12.5", "5", "6"), Linea("5005", "111", "KID'S", "10", "12.5", "7", "4"), "5005,FAC5005"), "5005")
-            v.Pulsar("cmdcalcular")
-            v.Pulsar("cmdenviar")
+            v.Enviar("5005", Pedidos.Escribir("comilla.csv", Linea("5005", "111", "KID'S", "10", "12.5", "5", "6"), Linea("5005", "111", "KID'S", "10", "12.5", "7", "4"), "5005,FAC5005"))
             v.Pulsar("cmdpdf")
             Assert.Contains("(111  KID'S  10  12.5  125  5  6  7  4)", File.ReadAllText(Path.Combine(Ventana.Datos, "Reportes", "5005.pdf")))
         End Using
