@@ -114,28 +114,22 @@ Module formulas
     ''' </summary>
     Public Function aLFANUMERICO(ByVal strItem As String) As Boolean
         Dim tr
-        Dim aux As Object = True
         If Len(strItem) <= 0 Then
-            aux = False
-            aLFANUMERICO = aux
-            Exit Function
+            Return False
         End If
 
 
         For tr = 1 To Len(strItem)
             Dim ca = LCase(Mid(strItem, tr, 1))
             If InStr("abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ", ca) <= 0 And Not IsNumeric(ca) Then
-                aux = False
-                aLFANUMERICO = aux
-                Exit Function
+                Return False
             End If
         Next
 
         If Left(strItem, 1) = "." Or Right(strItem, 1) = "." Then
-            aux = False
-            aLFANUMERICO = aux
+            Return False
         Else
-            aLFANUMERICO = aux
+            Return True
         End If
     End Function
     ''' <summary>
@@ -146,7 +140,7 @@ Module formulas
     Public Function Formato(ByVal txt As String, ByVal lng As Integer, ByVal dec As Integer) As String
         ' Padding comes from this string, so widths beyond 40 zeros cannot be filled.
         Dim blanco As String = "0000000000000000000000000000000000000000"
-        Dim i, de, en, re As String
+        Dim de, en, re As String
 
         Select Case txt
             Case Is = ""
@@ -179,8 +173,7 @@ Module formulas
                     re = en
                 End If
         End Select
-        i = re
-        Formato = i
+        Formato = re
     End Function
     Public Function Leercontenidodearchivo(ByVal RutaArchivo As String) As oFile_Type
         Dim Contenido As String = ""
@@ -192,7 +185,6 @@ Module formulas
             respuesta.DescErr = ""
             respuesta.Contenido = ""
             fs = New System.IO.FileStream(RutaArchivo, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            sReader = New System.IO.StreamReader(fs)
             sReader = New System.IO.StreamReader(fs)
             Contenido = sReader.ReadToEnd()
             sReader.Close()
@@ -212,18 +204,7 @@ Module formulas
     ''' True when the store count splits evenly into groups of four.
     ''' </summary>
     Public Function valor(ByVal total As Integer) As Boolean
-
-        Dim z As Double
-        Dim r As Double
-
-        z = total
-        r = z Mod 4
-
-        If r = 0 Then
-            Return True
-        Else
-            Return False
-        End If
+        Return total Mod 4 = 0
     End Function
     ''' <summary>
     ''' Number of four-store groups. With bandera True only full groups count: 10 stores give 2.
@@ -231,35 +212,21 @@ Module formulas
     ''' </summary>
     Public Function NG(ByVal ntiendas As Integer, ByVal bandera As Boolean) As Integer
         Dim a As Double
-        Dim nc As String
         Dim nc1() As Object
         a = ntiendas / 4
         If bandera Then
-            Dim b1 As Double
-            b1 = Int(a)
-            NG = b1
+            NG = Int(a)
         Else
-            nc = InStr(Str(a), ".", CompareMethod.Text)
             nc1 = Split(a, ".")
             a = nc1(0) + 1
-            Dim b1 As Double
-            b1 = Int(a)
-            NG = b1
+            NG = Int(a)
         End If
-
-
     End Function
     ''' <summary>
     ''' Stores left over after full groups of four: 10 gives 2.
     ''' </summary>
     Public Function sobran(ByVal total As Integer) As Integer
-        Dim z As Double
-        Dim r As Double
-
-        z = total
-        r = z Mod 4
-        Return r
-
+        Return total Mod 4
     End Function
 
     ''' <summary>
@@ -273,19 +240,15 @@ Module formulas
     ''' Builds one insert for a SKU row carrying up to four store and quantity pairs.
     ''' </summary>
     Public Function generando_detalle(ByVal oc As String, ByVal SKU As String, ByVal estilo As String, ByVal Cant_SKU As String, ByVal Costo_Unitario As String, ByVal Costo_Extendido As String, ByVal Tienda As String, ByVal Cant_Tienda As String, ByVal Tienda1 As String, ByVal Cant_Tienda1 As String, ByVal Tienda2 As String, ByVal Cant_Tienda2 As String, ByVal Tienda3 As String, ByVal Cant_Tienda3 As String, ByVal x1 As Integer, ByVal cliente As String) As String
-        Dim str1 As String = ""
-        str1 = "insert into detalle (id,SKU,estilo,Cant_SKU,Costo_Unitario,Costo_Extendido,Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,Tienda2,Cant_Tienda2,Tienda3,Cant_Tienda3,Cliente) values ('" & EscaparSql(oc) & "','" & EscaparSql(SKU) & "','" & EscaparSql(estilo) & "' ,'" & EscaparSql(Cant_SKU) & "','" & EscaparSql(Costo_Unitario) & " ','" & EscaparSql(Costo_Extendido) & "','" & EscaparSql(Tienda) & "','" & EscaparSql(Cant_Tienda) & "','" & EscaparSql(Tienda1) & "','" & EscaparSql(Cant_Tienda1) & "','" & EscaparSql(Tienda2) & "','" & EscaparSql(Cant_Tienda2) & "','" & EscaparSql(Tienda3) & "','" & EscaparSql(Cant_Tienda3) & "','" & EscaparSql(cliente) & "')"
-        generando_detalle = str1
+        generando_detalle = "insert into detalle (id,SKU,estilo,Cant_SKU,Costo_Unitario,Costo_Extendido,Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,Tienda2,Cant_Tienda2,Tienda3,Cant_Tienda3,Cliente) values ('" & EscaparSql(oc) & "','" & EscaparSql(SKU) & "','" & EscaparSql(estilo) & "' ,'" & EscaparSql(Cant_SKU) & "','" & EscaparSql(Costo_Unitario) & " ','" & EscaparSql(Costo_Extendido) & "','" & EscaparSql(Tienda) & "','" & EscaparSql(Cant_Tienda) & "','" & EscaparSql(Tienda1) & "','" & EscaparSql(Cant_Tienda1) & "','" & EscaparSql(Tienda2) & "','" & EscaparSql(Cant_Tienda2) & "','" & EscaparSql(Tienda3) & "','" & EscaparSql(Cant_Tienda3) & "','" & EscaparSql(cliente) & "')"
     End Function
     Public Function generando_detalle1(ByVal oc As String, ByVal SKU As String, ByVal estilo As String, ByVal Cant_SKU As String, ByVal Costo_Unitario As String, ByVal Costo_Extendido As String, ByVal x1 As Integer, ByVal ncliente As String) As String
-        Dim str1 As String = ""
         ' An empty style is stored as the literal "SKU".
         If estilo = "" Then
             estilo = "SKU"
         End If
 
-        str1 = "insert into detalle (id,SKU,estilo,Cant_SKU,Costo_Unitario,Costo_Extendido,cliente) values ('" & EscaparSql(oc) & "','" & EscaparSql(SKU) & "','" & EscaparSql(estilo) & "' ,'" & EscaparSql(Cant_SKU) & "','" & EscaparSql(Costo_Unitario) & " ','" & EscaparSql(Costo_Extendido) & "','" & EscaparSql(ncliente) & "')"
-        generando_detalle1 = str1
+        generando_detalle1 = "insert into detalle (id,SKU,estilo,Cant_SKU,Costo_Unitario,Costo_Extendido,cliente) values ('" & EscaparSql(oc) & "','" & EscaparSql(SKU) & "','" & EscaparSql(estilo) & "' ,'" & EscaparSql(Cant_SKU) & "','" & EscaparSql(Costo_Unitario) & " ','" & EscaparSql(Costo_Extendido) & "','" & EscaparSql(ncliente) & "')"
     End Function
     ''' <summary>
     ''' Appends to one log file per day, named ddMMyyyy.err, in the startup folder.
@@ -294,7 +257,7 @@ Module formulas
         Dim f As String = Format(Now, "ddMMyyyy") & ".err"
         FileOpen(20, Application.StartupPath & "\" & f, OpenMode.Append)
 
-        PrintLine(20, CStr(CDate(Now)) & ", " & txt)
+        PrintLine(20, CStr(Now) & ", " & txt)
 
         FileClose(20)
     End Sub
@@ -323,13 +286,6 @@ Module formulas
     End Sub
 
     Public Sub proxy()
-        ' Only the last Domain assignment takes effect, so the credential's domain always comes
-        ' from cProxy.dominio.
-        cr.Domain = cProxy.servidor
-
-        Dim NC As String = cProxy.servidor
-
-        cr.Domain = cProxy.servidor
         cr.Domain = cProxy.dominio
         cr.UserName = cProxy.usuario
         cr.Password = cProxy.passs

@@ -358,7 +358,7 @@ Partial Public Class TelleNor
 
             If cantsku < spread_detalle.Sheets(0).RowCount Then
                 If IsNumeric(spread_detalle.Sheets(0).GetValue(cantsku, 2)) And IsNumeric(spread_detalle.Sheets(0).GetValue(cantsku, 3)) Then
-                    CostoTextendido = CostoTextendido + Val((spread_detalle.Sheets(0).GetValue(cantsku, 2) * spread_detalle.Sheets(0).GetValue(cantsku, 3)))
+                    CostoTextendido = CostoTextendido + Val(spread_detalle.Sheets(0).GetValue(cantsku, 2) * spread_detalle.Sheets(0).GetValue(cantsku, 3))
                 Else
                     aviso.Text = "En el detalle en la posición " & cantsku & " la cantidad o costo no es numérico"
                     ' Exit Function returns the default False, and the totals shown earlier are
@@ -542,7 +542,6 @@ Partial Public Class TelleNor
         Dim numero_factura As String
         Dim canT As String
         Dim CajasT As String
-        Dim SimplificadorDeLegOC As Integer
         Dim SimplificadorDeProvee As String
         Dim Partecosto() As String
         Dim poshay As Integer
@@ -555,7 +554,6 @@ Partial Public Class TelleNor
 
                 NoOCS = txtcompra.Text
                 NoOCS = Formato(NoOCS, 6, 0)
-                NoOCc = txtcompra.Text
                 NoOCc = Formato(txtcompra.Text, LocalidadLongFija, 0)
 
                 ' File name is "A", the 6-wide order number, then "A.CSV", saved under the folder
@@ -576,7 +574,6 @@ Partial Public Class TelleNor
                 canT = txtcantidadT.Text
                 CostoTextendido = txtcostoT.Text
                 CajasT = txtcajast.Text
-                SimplificadorDeLegOC = Len(txtcompra.Text)
 
                 ' These fields are widened only when shorter than their width. Longer values go
                 ' into the record unchanged.

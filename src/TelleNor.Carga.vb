@@ -21,7 +21,6 @@ Partial Public Class TelleNor
         Dim ultimo As Integer
         Dim conta_caja As Integer
         Dim modificando As Boolean
-        Dim modificand2 As Integer
         Try
 
             conta_vendor = 0
@@ -172,10 +171,8 @@ Partial Public Class TelleNor
                             ' "1".
                             If temporal <> valor_comparar Then
                                 modificando = True
-                                modificand2 = 0
                             Else
                                 modificando = False
-                                modificand2 = 1
                                 Exit For
                             End If
 
@@ -347,7 +344,6 @@ Partial Public Class TelleNor
                 ' With no saved credentials the Login dialog runs first. If it does not create
                 ' creden.ps, usuario and password stay unset and are sent as they are.
                 Dim fom As New Login
-                Dim frmMP As New TelleNor
                 fom.ShowDialog()
 
                 If File.Exists(Application.StartupPath & "\creden.ps") Then

@@ -14,8 +14,7 @@ Partial Public Class TelleNor
     Private Function mandandoagarverixC(ByVal usuario As String, ByVal password As String, ByVal nombrearchivo As String) As Boolean
         Dim objProxy As New jalmetro.Servicevelnetro
         Dim oFile As New oFile_Type
-        Dim dato1, dato2 As New jalmetro.UploadFile_Type
-        Dim adjunto() As Byte
+        Dim dato2 As New jalmetro.UploadFile_Type
 
         Try
 
@@ -167,9 +166,6 @@ Partial Public Class TelleNor
                     If cedi = True Then
                         Dim cr As New System.Net.NetworkCredential
                         Dim pro As New System.Net.WebProxy(host, CInt(puerto))
-                        cr.Domain = host
-                        Dim pss As String = host
-                        cr.Domain = host
                         cr.Domain = ipProxy
                         cr.UserName = usuarioProxy
                         cr.Password = passProxy
@@ -207,16 +203,14 @@ Partial Public Class TelleNor
             Dim tippos As Boolean
             Dim cajas As Integer
             Dim latotal As Integer
-            Dim NL, l As Integer
+            Dim NL As Integer
             Dim ultimocontador, totaldist As Integer
             Dim contador As Integer
-            Dim v As Integer
             Dim linea As String
 
 
             Dim canttienda As Integer
 
-            Dim default_sob As Boolean
             For i = 0 To lod
                 Application.DoEvents()
                 If i = 0 Then

@@ -6,9 +6,6 @@ Imports System.IO
 Partial Public Class TelleNor
     Inherits System.Windows.Forms.Form
 
-#Region " Código generado por el Diseñador de Windows Forms "
-#End Region
-
     Private Function genera_b(ByVal ncliente As String, ByVal password As String)
         Dim cadena As String
         Dim cadenac As String
@@ -23,20 +20,19 @@ Partial Public Class TelleNor
 
         nomarch_z = "A" & NoOCS & "Z.CSV"
 
-        Dim bandera As Boolean
         Dim precio, cajast, cajastienda As String
         Dim cantpedida As String
-        Dim cantcajas, cantenviada, contador2, cantdatos As Integer
+        Dim cantcajas, cantenviada As Integer
         Dim spread1, spread2, spread3, sku As String
         Dim x As Integer
         Dim ex As Exception
         Try
             ' All four files are opened, and so created or truncated, before any validation. Every
             ' early exit therefore calls CERRAR_TODO, and the emptied files stay on disk.
-            FileOpen(3, (salvar & nomarch), OpenMode.Output)
-            FileOpen(4, (salvar & nomarch_c), OpenMode.Output)
-            FileOpen(5, (salvar & nomarch_d), OpenMode.Output)
-            FileOpen(6, (salvar & nomarch_z), OpenMode.Output)
+            FileOpen(3, salvar & nomarch, OpenMode.Output)
+            FileOpen(4, salvar & nomarch_c, OpenMode.Output)
+            FileOpen(5, salvar & nomarch_d, OpenMode.Output)
+            FileOpen(6, salvar & nomarch_z, OpenMode.Output)
             If Not (IsNumeric(Backorder)) Then
                 aviso.Text = "Error....El Back Order debe ser un valor numérico " & Backorder
                 CERRAR_TODO()
@@ -48,10 +44,6 @@ Partial Public Class TelleNor
                 Exit Function
             End If
 
-
-            contador2 = 0
-            cantdatos = 1
-            bandera = False
 
             ' Runs contador rows. A detail line is written only while x is within spread_detalle,
             ' so later rows only feed the per-store files.
@@ -323,60 +315,41 @@ Partial Public Class TelleNor
 
     Private Function mandandotodos(ByVal ncliente As String, ByVal password As String) As mandando_type
         Dim RespuestaSO As New mandando_type
-        Dim problemones, problemon2, problemon3, problemon5, problemon7, problemon7_c As Boolean
-        problemones = False
-        problemon2 = False
-        problemon3 = False
-        problemon7_c = False
-        problemon7 = False
-        problemon5 = False
         Try
             ' numero is set before each upload so that both the early returns and the Catch report
             ' the step that was in progress to borrarcuandoE and to the caller.
             RespuestaSO.numero = 1
-            problemones = mandandoagarverix(ncliente, password, Rnombres.ArchivoA)
-
-            If problemones = False Then
+            If Not mandandoagarverix(ncliente, password, Rnombres.ArchivoA) Then
                 borrarcuandoE(RespuestaSO.numero)
                 RespuestaSO.status = False
                 Return RespuestaSO
             End If
             RespuestaSO.numero = 2
-            problemon2 = mandandoagarverix(ncliente, password, Rnombres.ArchivoB)
-
-            If problemon2 = False Then
+            If Not mandandoagarverix(ncliente, password, Rnombres.ArchivoB) Then
                 borrarcuandoE(RespuestaSO.numero)
                 RespuestaSO.status = False
                 Return RespuestaSO
             End If
             RespuestaSO.numero = 3
-            problemon3 = mandandoagarverix(ncliente, password, Rnombres.ArchivoC)
-
-            If problemon3 = False Then
+            If Not mandandoagarverix(ncliente, password, Rnombres.ArchivoC) Then
                 borrarcuandoE(RespuestaSO.numero)
                 RespuestaSO.status = False
                 Return RespuestaSO
             End If
             RespuestaSO.numero = 4
-            problemon7_c = mandandoagarverix(ncliente, password, Rnombres.ArchivoD)
-
-            If problemon7_c = False Then
+            If Not mandandoagarverix(ncliente, password, Rnombres.ArchivoD) Then
                 borrarcuandoE(RespuestaSO.numero)
                 RespuestaSO.status = False
                 Return RespuestaSO
             End If
             RespuestaSO.numero = 5
-            problemon7 = mandandoagarverix(ncliente, password, Rnombres.ArchivoZ)
-
-            If problemon7 = False Then
+            If Not mandandoagarverix(ncliente, password, Rnombres.ArchivoZ) Then
                 borrarcuandoE(RespuestaSO.numero)
                 RespuestaSO.status = False
                 Return RespuestaSO
             End If
             RespuestaSO.numero = 6
-            problemon5 = mandandoagarverixC(ncliente, password, Rnombres.cobroasn)
-
-            If problemon5 = False Then
+            If Not mandandoagarverixC(ncliente, password, Rnombres.cobroasn) Then
                 borrarcuandoE(RespuestaSO.numero)
                 RespuestaSO.status = False
                 Return RespuestaSO
@@ -505,7 +478,6 @@ Partial Public Class TelleNor
     End Function
     Private Function mandandoagarverix(ByVal usuario As String, ByVal password As String, ByVal nombrearchivo As String) As Boolean
         Dim objsocket As New jalmetro.Servicevelnetro
-        Dim Archivo As New jalmetro.UploadFile_Type
         Dim resp_b As New jalmetro.UploadFile_Type
         Dim carpetasubirservidor As String
         Dim leercontenidodelArchivos As New oFile_Type
@@ -575,14 +547,14 @@ Partial Public Class TelleNor
     ''' </summary>
     Private Function mover(ByVal ruta As String, ByVal archivo As String, ByVal carpetaMover As String)
         Try
-            CreaEstaCarpeta((ruta & "\" & carpetaMover))
+            CreaEstaCarpeta(ruta & "\" & carpetaMover)
             Dim largo As Integer = Len(archivo) - 4
             Dim numero_c As String = Mid(archivo, 1, largo)
-            If File.Exists((ruta & "\" & carpetaMover & "\" & numero_c)) Then
-                Kill((ruta & "\" & carpetaMover & "\" & numero_c))
+            If File.Exists(ruta & "\" & carpetaMover & "\" & numero_c) Then
+                Kill(ruta & "\" & carpetaMover & "\" & numero_c)
             End If
-            File.Copy((ruta & archivo), (ruta & "\" & carpetaMover & "\" & numero_c))
-            Kill((ruta & archivo))
+            File.Copy(ruta & archivo, ruta & "\" & carpetaMover & "\" & numero_c)
+            Kill(ruta & archivo)
         Catch ex As Exception
         End Try
     End Function
@@ -592,14 +564,14 @@ Partial Public Class TelleNor
     ''' </summary>
     Private Function moverE(ByVal ruta As String, ByVal archivo As String, ByVal carpetaMover As String)
         Try
-            CreaEstaCarpeta((ruta & "\" & carpetaMover))
+            CreaEstaCarpeta(ruta & "\" & carpetaMover)
             Dim largo As Integer = Len(archivo) - 4
             Dim numero_c As String = Mid(archivo, 1, largo)
-            If File.Exists((ruta & "\" & carpetaMover & "\" & numero_c)) Then
-                Kill((ruta & "\" & carpetaMover & "\" & numero_c))
+            If File.Exists(ruta & "\" & carpetaMover & "\" & numero_c) Then
+                Kill(ruta & "\" & carpetaMover & "\" & numero_c)
             End If
-            File.Copy((ruta & numero_c), (ruta & "\" & carpetaMover & "\" & numero_c))
-            Kill((ruta & numero_c))
+            File.Copy(ruta & numero_c, ruta & "\" & carpetaMover & "\" & numero_c)
+            Kill(ruta & numero_c)
         Catch ex As Exception
         End Try
     End Function

@@ -13,9 +13,7 @@ Partial Public Class TelleNor
 
 
     Private Function generando_tienda(ByVal oc As String, ByVal tienda As String, ByVal caja As String, ByVal tienda1 As String, ByVal caja1 As String, ByVal tienda2 As String, ByVal caja2 As String, ByVal tienda3 As String, ByVal caja3 As String, ByVal x1 As Integer, ByVal cliente As String) As Object
-        Dim sql As String = ""
-        sql = "insert into tiendas (id,Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,Tienda2,Cant_Tienda2,Tienda3,Cant_Tienda3,clientes) values ('" & Replace(oc, "'", "''") & "','" & Replace(tienda, "'", "''") & "','" & Replace(caja, "'", "''") & "','" & Replace(tienda1, "'", "''") & "','" & Replace(caja1, "'", "''") & "','" & Replace(tienda2, "'", "''") & "','" & Replace(caja2, "'", "''") & "','" & Replace(tienda3, "'", "''") & "','" & Replace(caja3, "'", "''") & "','" & Replace(cliente, "'", "''") & "')"
-        Return sql
+        Return "insert into tiendas (id,Tienda,Cant_Tienda,Tienda1,Cant_Tienda1,Tienda2,Cant_Tienda2,Tienda3,Cant_Tienda3,clientes) values ('" & Replace(oc, "'", "''") & "','" & Replace(tienda, "'", "''") & "','" & Replace(caja, "'", "''") & "','" & Replace(tienda1, "'", "''") & "','" & Replace(caja1, "'", "''") & "','" & Replace(tienda2, "'", "''") & "','" & Replace(caja2, "'", "''") & "','" & Replace(tienda3, "'", "''") & "','" & Replace(caja3, "'", "''") & "','" & Replace(cliente, "'", "''") & "')"
     End Function
 
     Private Function pdffisicoweb(ByVal ordenc As String, ByVal cliente As String) As Object
@@ -86,13 +84,7 @@ Partial Public Class TelleNor
     End Sub
 
     Private Sub linkReportaso_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkReportaso.LinkClicked
-        Dim explorer As New Process
-
-        Dim carpeta As String
-        carpeta = linkReportaso.Text
-        AbrirDireccion(carpeta)
-        explorer.Close()
-        explorer.Dispose()
+        AbrirDireccion(linkReportaso.Text)
         cmdpdf.Enabled = False
 
 

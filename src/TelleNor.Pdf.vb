@@ -9,7 +9,6 @@ Partial Public Class TelleNor
         Dim locatio As New jalmetro.Servicevelnetro
         Dim teb1 As Boolean
         Dim teb2 As Boolean
-        Dim ocat As String
         Dim oFile As oFile_Type
         Dim JalmeTroResult1 As New jalmetro.UploadFile_Type
         Dim JalmeTroResult2 As New jalmetro.UploadFile_Type
@@ -28,8 +27,7 @@ Partial Public Class TelleNor
         Try
             Bloqueo(False)
             Application.DoEvents()
-            ocat = txtcompra.Text
-            MsgBox("El Generar el PDF puede llevar unos minutos espere por favor Orden de Compra: " & ocat, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Aviso")
+            MsgBox("El Generar el PDF puede llevar unos minutos espere por favor Orden de Compra: " & txtcompra.Text, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Aviso")
             If bandera_distribucion Then
                 aviso.Text = "Generando la base de datos a Garverix....."
                 Try
@@ -194,7 +192,6 @@ Partial Public Class TelleNor
             End If
             If Not seguir Then Exit Sub
             Bloqueo(True)
-            Dim p As New Process
             Dim url As String
             url = formulas.Ajuste("FENDEVO.Reportes", "http://reportes.example/Reportes/") & txtcompra.Text & ".pdf"
             aviso.Text = "Reporte generado con éxito..."
@@ -202,8 +199,6 @@ Partial Public Class TelleNor
             linkReportaso.Text = url
             linkReportaso.Visible = True
             MsgBox("PDF generado con éxito", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Aviso")
-            p.Close()
-            p.Dispose()
             cmdpdf.Enabled = False
         Catch ex As Exception
             FileClose(1)
