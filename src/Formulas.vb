@@ -112,7 +112,7 @@ Module formulas
     ''' True only for a non-empty string made of ASCII letters and digits; accented letters, spaces
     ''' and punctuation give False.
     ''' </summary>
-    Public Function aLFANUMERICO(ByVal strItem As String) As Boolean
+    Public Function Alfanumerico(ByVal strItem As String) As Boolean
         Dim tr
         If Len(strItem) <= 0 Then
             Return False
@@ -203,7 +203,7 @@ Module formulas
     ''' <summary>
     ''' True when the store count splits evenly into groups of four.
     ''' </summary>
-    Public Function valor(ByVal total As Integer) As Boolean
+    Public Function GruposCompletos(ByVal total As Integer) As Boolean
         Return total Mod 4 = 0
     End Function
     ''' <summary>
@@ -285,7 +285,7 @@ Module formulas
         End Try
     End Sub
 
-    Public Sub proxy()
+    Public Sub CredencialesProxy()
         cr.Domain = cProxy.dominio
         cr.UserName = cProxy.usuario
         cr.Password = cProxy.passs

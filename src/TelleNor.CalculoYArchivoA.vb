@@ -148,7 +148,7 @@ Partial Public Class TelleNor
         Catch myE As Exception
 
             aviso.Text = "Error en módulo Calcular " & myE.Message
-            escribirerr("Error en módulo Calcular " & myE.Message)
+            EscribirErr("Error en módulo Calcular " & myE.Message)
             Return False
 
         End Try
@@ -262,7 +262,7 @@ Partial Public Class TelleNor
 
         Catch myE As Exception
 
-            escribirerr("Error en el módulo Xsku " & myE.Message)
+            EscribirErr("Error en el módulo Xsku " & myE.Message)
             aviso.Text = "Error en el módulo Xsku " & myE.Message
             Return False
         End Try
@@ -325,7 +325,7 @@ Partial Public Class TelleNor
     ''' the first non-numeric box or detail value.
     ''' </summary>
     Private Function calculartodo() As Boolean
-        Dim CantidadG As Integer
+        Dim totalcajas As Integer
         Dim cantidadc As Integer
         Dim cantsku As Integer
 
@@ -348,7 +348,7 @@ Partial Public Class TelleNor
                 If IsNumeric(spread_distribucionc.Sheets(0).GetText(cantsku, 1)) Then
                     cantidadc = Val(spread_distribucionc.Sheets(0).GetText(cantsku, 1))
 
-                    CantidadG = CantidadG + cantidadc
+                    totalcajas = totalcajas + cantidadc
 
                 Else
                     aviso.Text = "El valor de las cajas debe de ser numérico en la posición " & cantsku
@@ -370,7 +370,7 @@ Partial Public Class TelleNor
         Next
 
         txtcostoT.Text = CostoTextendido
-        txtcajast.Text = CantidadG
+        txtcajast.Text = totalcajas
         txtcantidadT.Text = cantidad_total
 
         Return True
@@ -379,7 +379,7 @@ Partial Public Class TelleNor
 
     Private Sub cmdenviar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdenviar.Click
 
-        Dim w As New Servicevelnetro
+        Dim objCliente As New Servicevelnetro
         Me.Cursor = Cursors.WaitCursor
         Try
 
@@ -400,13 +400,13 @@ Partial Public Class TelleNor
                 ' A proxy is set up only when cProxy.usar is true. Otherwise the service uses the
                 ' default connection.
                 If CBool(cProxy.usar) Then
-                    formulas.proxy()
+                    CredencialesProxy()
                     Dim wp As WebProxy = New WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                     wp.Credentials = cr
-                    w.Proxy = wp
+                    objCliente.Proxy = wp
                 End If
 
-                z = w.Valida(usuario, password, "")
+                z = objCliente.Valida(usuario, password, "")
 
                 If Not z.status Then
                     MsgBox("Verifique usuario y/o Password", MsgBoxStyle.Critical, "Error !!!!")
@@ -414,7 +414,7 @@ Partial Public Class TelleNor
                     lblcliente.Text = z.nombre
                 End If
             Catch myE As Exception
-                escribirerr(myE.Message)
+                EscribirErr(myE.Message)
                 MsgBox("Error de conexion al validar cliente", MsgBoxStyle.Critical, "Error")
                 aviso.Text = "No se tiene una respuesta satisfactoria "
                 Me.Cursor = Cursors.Default
@@ -432,7 +432,7 @@ Partial Public Class TelleNor
 
         Catch mype As Exception
             MsgBox("Error inesperado")
-            escribirerr(mype.Message)
+            EscribirErr(mype.Message)
             Me.Cursor = Cursors.Default
             Exit Sub
         End Try
@@ -477,7 +477,7 @@ Partial Public Class TelleNor
             cajasnull = True
             Return False
         Else
-            If Not aLFANUMERICO(txtfactura.Text) Then
+            If Not Alfanumerico(txtfactura.Text) Then
                 aviso.Text = "La Factura solo puede contener números y letras"
                 cajasnull = True
                 Return False
@@ -534,27 +534,27 @@ Partial Public Class TelleNor
     ''' </summary>
     Private Function generando_a(ByVal usuario As String, ByVal password As String)
         Dim a As String
-        Dim LocalidadLongFija As Integer
+        Dim LongitudOC As Integer
         Dim FechaOrdenCompra() As String
-        Dim ddfactura As String
-        Dim fechat As String
+        Dim fechatrans As String
+        Dim fechacancel As String
         Dim horat As String
         Dim numero_factura As String
         Dim canT As String
         Dim CajasT As String
-        Dim SimplificadorDeProvee As String
+        Dim proveedor As String
         Dim Partecosto() As String
         Dim poshay As Integer
 
         Try
-            LocalidadLongFija = Leer_long_OC()
+            LongitudOC = Leer_long_OC()
 
 
             If Not cajasnull Then ' No se han cambiado las cajas
 
                 NoOCS = txtcompra.Text
                 NoOCS = Formato(NoOCS, 6, 0)
-                NoOCc = Formato(txtcompra.Text, LocalidadLongFija, 0)
+                NoOCc = Formato(txtcompra.Text, LongitudOC, 0)
 
                 ' File name is "A", the 6-wide order number, then "A.CSV", saved under the folder
                 ' in salvar.
@@ -562,13 +562,13 @@ Partial Public Class TelleNor
 
                 Backorder = txtbacko.Text
                 localidad = txtlocalidad.Text
-                SimplificadorDeProvee = txtprove.Text
-                fechat = txtfecha.Text
-                FechaOrdenCompra = Split(fechat, "/", -1) ' mantengo FechaOrdenCompra por que me interesan los nombres y no el numero de elementos
+                proveedor = txtprove.Text
+                fechacancel = txtfecha.Text
+                FechaOrdenCompra = Split(fechacancel, "/", -1) ' mantengo FechaOrdenCompra por que me interesan los nombres y no el numero de elementos
                 ' The date keeps the first two parts as written and the last two characters of the
                 ' third. For example "15/03/2024" becomes "150324".
-                fechat = FechaOrdenCompra(0) & FechaOrdenCompra(1) & Microsoft.VisualBasic.Right(FechaOrdenCompra(2), 2)
-                ddfactura = txtFtrans.Text
+                fechacancel = FechaOrdenCompra(0) & FechaOrdenCompra(1) & Microsoft.VisualBasic.Right(FechaOrdenCompra(2), 2)
+                fechatrans = txtFtrans.Text
                 horat = txthtrans.Text
                 numero_factura = txtfactura.Text
                 canT = txtcantidadT.Text
@@ -579,7 +579,7 @@ Partial Public Class TelleNor
                 ' into the record unchanged.
                 If Len(Backorder) < 2 Then Backorder = Formato(Backorder, 2, 0)
                 If Len(localidad) < 5 Then localidad = Formato(localidad, 5, 0)
-                If Len(SimplificadorDeProvee) < 6 Then SimplificadorDeProvee = Formato(SimplificadorDeProvee, 6, 0)
+                If Len(proveedor) < 6 Then proveedor = Formato(proveedor, 6, 0)
 
                 ' BB is appended before cutting, so the invoice field is never longer than 12
                 ' characters.
@@ -608,7 +608,7 @@ Partial Public Class TelleNor
                 ' Record layout, eleven comma-separated fields: order, back order, location,
                 ' supplier, order date, transmission date, transmission time, invoice, quantity,
                 ' cost, boxes.
-                a = NoOCc & "," & Backorder & "," & localidad & "," & SimplificadorDeProvee & "," & fechat & "," & ddfactura & "," & horat & "," & numero_factura & "," & canT & "," & CostoTextendido & "," & CajasT
+                a = NoOCc & "," & Backorder & "," & localidad & "," & proveedor & "," & fechacancel & "," & fechatrans & "," & horat & "," & numero_factura & "," & canT & "," & CostoTextendido & "," & CajasT
 
                 PrintLine(2, a)
 

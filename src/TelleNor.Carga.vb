@@ -7,24 +7,24 @@ Partial Public Class TelleNor
     Private Sub llenar(ByVal importar1 As String)
 
         Dim res As Array
-        Dim kt As Integer
+        Dim lineas As Integer
         Dim bandera As Boolean
 
-        Dim conta_vendor As Integer
-        Dim conta_pn As Integer
+        Dim filas_detalle As Integer
+        Dim sku_anterior As Integer
         Dim valor_comparar As String
 
 
         Dim importr As String
         Dim cant_pedida As Double
-        Dim jcaja2 As Integer
+        Dim sku As Integer
         Dim ultimo As Integer
         Dim conta_caja As Integer
-        Dim modificando As Boolean
+        Dim tienda_nueva As Boolean
         Try
 
-            conta_vendor = 0
-            kt = 0
+            filas_detalle = 0
+            lineas = 0
 
             OCS = Me.cbOC.SelectedItem
             bandera = True
@@ -35,15 +35,15 @@ Partial Public Class TelleNor
             Me.txtfactura.Text = ""
             Me.txthtrans.Text = ""
 
-            conta_pn = 0
+            sku_anterior = 0
 
 
             ' Setting the counts to zero clears every sheet of the previously loaded order before
             ' reading.
-            Me.spread_detalle.Sheets(0).RowCount = kt
-            Me.spread_distribucionc.Sheets(0).Rows.Count = kt
+            Me.spread_detalle.Sheets(0).RowCount = lineas
+            Me.spread_distribucionc.Sheets(0).Rows.Count = lineas
 
-            spread_distribucion.Sheets(0).Rows.Count = kt
+            spread_distribucion.Sheets(0).Rows.Count = lineas
             spread_detalle.Sheets(0).Columns(5).Visible = False
             spread_detalle.Sheets(0).Columns(6).Visible = False
             spread_detalle.Sheets(0).Columns(7).Visible = False
@@ -71,29 +71,29 @@ Partial Public Class TelleNor
                     End If
                     ' Field 9 is converted to Integer here. A non-numeric value throws and ends
                     ' the load through the Catch.
-                    jcaja2 = res(9)
+                    sku = res(9)
 
-                    kt = kt + 1
+                    lineas = lineas + 1
 
                     ' A new detail row starts whenever field 9 differs from the previous line's,
-                    ' so only consecutive lines group together. Because conta_pn starts at 0, a
+                    ' so only consecutive lines group together. Because sku_anterior starts at 0, a
                     ' first line whose field 9 is 0 opens no row.
-                    If conta_pn <> jcaja2 Then
+                    If sku_anterior <> sku Then
 
-                        ReDim Preserve Me.Csku(conta_vendor)
-                        If kt > 1 Then
-                            Me.Csku(conta_vendor) = kt
+                        ReDim Preserve Me.Csku(filas_detalle)
+                        If lineas > 1 Then
+                            Me.Csku(filas_detalle) = lineas
                         End If
-                        conta_pn = jcaja2
+                        sku_anterior = sku
 
-                        conta_vendor = conta_vendor + 1
+                        filas_detalle = filas_detalle + 1
 
-                        Me.spread_detalle.Sheets(0).RowCount = conta_vendor
-                        spread_detalle.Sheets(0).RowCount = conta_vendor
-                        spread_detalle.Sheets(0).SetText(conta_vendor - 1, 0, res(9))
-                        spread_detalle.Sheets(0).SetText(conta_vendor - 1, 1, res(11))
-                        spread_detalle.Sheets(0).SetText(conta_vendor - 1, 2, Val(res(13)))
-                        spread_detalle.Sheets(0).SetText(conta_vendor - 1, 3, Val(res(16)))
+                        Me.spread_detalle.Sheets(0).RowCount = filas_detalle
+                        spread_detalle.Sheets(0).RowCount = filas_detalle
+                        spread_detalle.Sheets(0).SetText(filas_detalle - 1, 0, res(9))
+                        spread_detalle.Sheets(0).SetText(filas_detalle - 1, 1, res(11))
+                        spread_detalle.Sheets(0).SetText(filas_detalle - 1, 2, Val(res(13)))
+                        spread_detalle.Sheets(0).SetText(filas_detalle - 1, 3, Val(res(16)))
 
 
                         If Trim(res(19)) = "PZA" Then
@@ -101,18 +101,18 @@ Partial Public Class TelleNor
                             ' minus 4, times 6, gives 36.
                             Dim resta As Double = Val(res(16)) - Val(res(15))
                             cant_pedida = resta * Val(res(13))
-                            spread_detalle.Sheets(0).SetText(conta_vendor - 1, 4, cant_pedida)
+                            spread_detalle.Sheets(0).SetText(filas_detalle - 1, 4, cant_pedida)
                         Else
                             ' Only non-PZA lines add to costo_total, and this method never resets
                             ' it, so the total carries over when another order is loaded.
                             Me.costo_total = Me.costo_total + (res(17))
-                            spread_detalle.Sheets(0).SetText(conta_vendor - 1, 4, res(17))
+                            spread_detalle.Sheets(0).SetText(filas_detalle - 1, 4, res(17))
                         End If
 
                         'res(17) importe
-                        spread_detalle.Sheets(0).SetText(conta_vendor - 1, 5, Val(res(13)))
-                        spread_detalle.Sheets(0).SetText(conta_vendor - 1, 6, Val(res(15)))
-                        spread_detalle.Sheets(0).SetText(conta_vendor - 1, 7, Me.Csku(conta_vendor - 1))
+                        spread_detalle.Sheets(0).SetText(filas_detalle - 1, 5, Val(res(13)))
+                        spread_detalle.Sheets(0).SetText(filas_detalle - 1, 6, Val(res(15)))
+                        spread_detalle.Sheets(0).SetText(filas_detalle - 1, 7, Me.Csku(filas_detalle - 1))
                     End If
 
 
@@ -120,18 +120,18 @@ Partial Public Class TelleNor
 
                         bandera_distribucion = True
                         txtcajast.Enabled = False
-                        ' Distribution rows are indexed by line count kt, not by detail row, so
+                        ' Distribution rows are indexed by line count lineas, not by detail row, so
                         ' lines without a distribution leave blank rows between them.
-                        spread_distribucion.Sheets(0).Rows.Count = kt
-                        spread_distribucion.Sheets(0).SetText(kt - 1, 0, (res(9)))
-                        spread_distribucion.Sheets(0).SetText(kt - 1, 1, (res(20)))
+                        spread_distribucion.Sheets(0).Rows.Count = lineas
+                        spread_distribucion.Sheets(0).SetText(lineas - 1, 0, (res(9)))
+                        spread_distribucion.Sheets(0).SetText(lineas - 1, 1, (res(20)))
 
                         If res(21) <> "" Then
-                            spread_distribucion.Sheets(0).SetText(kt - 1, 2, Val(res(21)))
-                            spread_distribucion.Sheets(0).SetText(kt - 1, 3, Val(res(21)))
+                            spread_distribucion.Sheets(0).SetText(lineas - 1, 2, Val(res(21)))
+                            spread_distribucion.Sheets(0).SetText(lineas - 1, 3, Val(res(21)))
                         Else
-                            spread_distribucion.Sheets(0).SetText(kt - 1, 2, "0")
-                            spread_distribucion.Sheets(0).SetText(kt - 1, 3, "0")
+                            spread_distribucion.Sheets(0).SetText(lineas - 1, 2, "0")
+                            spread_distribucion.Sheets(0).SetText(lineas - 1, 3, "0")
                         End If
 
 
@@ -166,20 +166,20 @@ Partial Public Class TelleNor
                             temporal = vt(k)
 
 
-                            ' modificando ends True only when no entry of vt equals the value, so
+                            ' tienda_nueva ends True only when no entry of vt equals the value, so
                             ' each distinct store value gets exactly one summary row, starting at
                             ' "1".
                             If temporal <> valor_comparar Then
-                                modificando = True
+                                tienda_nueva = True
                             Else
-                                modificando = False
+                                tienda_nueva = False
                                 Exit For
                             End If
 
                         Next
 
 
-                        If modificando = True Then
+                        If tienda_nueva = True Then
                             ReDim Preserve vt(conta_caja)
                             vt(conta_caja) = Trim(valor_comparar)
 
@@ -199,7 +199,7 @@ Partial Public Class TelleNor
 
                         ' The distribution grids are hidden only when the first line of the order
                         ' has no store value. A later line without one does not hide them again.
-                        If kt = 1 Then
+                        If lineas = 1 Then
                             Label14.Visible = False
                             Label15.Visible = False
                             spread_distribucion.Visible = False
@@ -230,7 +230,7 @@ Partial Public Class TelleNor
             Me.aviso.Text = ""
             ' contador holds the number of lines read for this order, not the number of detail
             ' rows.
-            Me.contador = kt
+            Me.contador = lineas
 
             ' The transfer date is six digits: day, month and two-digit year.
             txtFtrans.Text = Format(Now, "ddMMyy")
@@ -270,10 +270,10 @@ Partial Public Class TelleNor
         flag_calculo = False
         Try
 
-            Dim archivoon As String
+            Dim credenciales As String
             Dim sArray() As Object
             Dim conta As Integer
-            Dim mistrqings As String
+            Dim mensajeError As String
 
 
             BorrarCarpeta(Application.StartupPath & "\temp")
@@ -287,14 +287,14 @@ Partial Public Class TelleNor
             linkReportaso.Visible = False
             CreaEstaCarpeta(salvar)
 
-            archivoon = buscandoUP(Application.StartupPath & "\creden.ps")
+            credenciales = buscandoUP(Application.StartupPath & "\creden.ps")
             conta = 0
-            If archivoon <> "" Then
+            If credenciales <> "" Then
 
                 ' The credentials file holds eight "|"-separated fields: user, password, proxy
                 ' flag, proxy server, port, proxy user, proxy password and domain. Fewer fields
                 ' throw and land in the outer Catch.
-                sArray = Split(archivoon, "|")
+                sArray = Split(credenciales, "|")
 
                 usuario = sArray(0)
                 cliente = usuario
@@ -311,14 +311,14 @@ Partial Public Class TelleNor
 
 
                 ' Up to three attempts are made. Success sets conta to 3 to leave the loop, while
-                ' each failure keeps its message in mistrqings, so the form closes if all three
+                ' each failure keeps its message in mensajeError, so the form closes if all three
                 ' fail.
                 Do Until conta = 3
                     Try
                         conta = conta + 1
 
                         If cProxy.usar = True Then
-                            formulas.proxy()
+                            CredencialesProxy()
                             Dim myProxyObj As New System.Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             myProxyObj.Credentials = cr
                             objCliente.Proxy = myProxyObj
@@ -326,16 +326,16 @@ Partial Public Class TelleNor
 
                         objresul = objCliente.Valida(usuario, password, "")
                         conta = 3
-                        mistrqings = ""
+                        mensajeError = ""
                     Catch ex As Exception
                         MsgBox("Error de conexion con garverix ....")
-                        mistrqings = ex.Message
+                        mensajeError = ex.Message
                     End Try
 
                 Loop
 
-                If mistrqings <> "" Then
-                    EscribirErr("Error de conexion con garverix ...." & mistrqings)
+                If mensajeError <> "" Then
+                    EscribirErr("Error de conexion con garverix ...." & mensajeError)
                     Me.Close()
                 End If
 
@@ -349,10 +349,10 @@ Partial Public Class TelleNor
                 If File.Exists(Application.StartupPath & "\creden.ps") Then
 
 
-                    archivoon = buscandoUP(Application.StartupPath & "\creden.ps")
+                    credenciales = buscandoUP(Application.StartupPath & "\creden.ps")
 
 
-                    sArray = Split(archivoon, "|")
+                    sArray = Split(credenciales, "|")
 
                     usuario = sArray(0)
                     cliente = usuario
@@ -371,21 +371,21 @@ Partial Public Class TelleNor
                     Try
                         conta = conta + 1
                         If cProxy.usar = True Then
-                            formulas.proxy()
+                            CredencialesProxy()
                             Dim myProxyObj As New System.Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             myProxyObj.Credentials = cr
                             objCliente.Proxy = myProxyObj
                         End If
                         objresul = objCliente.Valida(usuario, password, "")
                         conta = 3
-                        mistrqings = ""
+                        mensajeError = ""
                     Catch ex As Exception
                         MsgBox("Error de conexion con garverix ....")
-                        mistrqings = ex.Message
+                        mensajeError = ex.Message
                     End Try
                 Loop
-                If mistrqings <> "" Then
-                    EscribirErr("Error de conexion con garverix ...." & mistrqings)
+                If mensajeError <> "" Then
+                    EscribirErr("Error de conexion con garverix ...." & mensajeError)
                     Me.Close()
 
                 End If

@@ -20,8 +20,8 @@ Partial Public Class TelleNor
 
             oFile = Leercontenidodearchivo(salvar & nombrearchivo)
             If oFile.Status Then
-                Dim contenidobytes As String
-                contenidobytes = oFile.Contenido
+                Dim contenido As String
+                contenido = oFile.Contenido
                 'MANDANDO EL ARCHIVO A GARVERIX
                 Try
                     Dim intentos As Integer = 0
@@ -30,13 +30,13 @@ Partial Public Class TelleNor
                         intentos = intentos + 1
                         aviso.Text = "Mandando el archivo a Garverix: " & nombrearchivo
                         If cProxy.usar Then
-                            formulas.proxy()
+                            CredencialesProxy()
                             Dim oProxy As System.Net.WebProxy
                             oProxy = New System.Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             oProxy.Credentials = cr
                             objProxy.Proxy = oProxy
                         End If
-                        dato2 = objProxy.UploadFile(usuario, password, ASN, nombrearchivo, contenidobytes, subirservidor)
+                        dato2 = objProxy.UploadFile(usuario, password, ASN, nombrearchivo, contenido, subirservidor)
                         If Not dato2.Status Then
                             aviso.Text = "Al subir el Backup " & dato2.DescErr
                             EscribirErr("Al subir el Backup " & dato2.DescErr)
@@ -125,7 +125,7 @@ Partial Public Class TelleNor
     End Sub
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        Dim ipProxy As String
+        Dim dominio As String
         Dim frm As New Login
         Dim objProxy As New jalmetro.Servicevelnetro
         Dim passProxy, puerto As String
@@ -143,30 +143,30 @@ Partial Public Class TelleNor
             Dim cadena As String
             cadena = buscandoUP(System.Windows.Forms.Application.StartupPath & "\creden.ps")
             If cadena <> "" Then
-                Dim cedi As Boolean
+                Dim usarProxy As Boolean
                 Dim usuarioProxy As String
                 Dim datos() As Object = Split(cadena, "|")
                 usuario = datos(0)
                 cliente = usuario
                 password = datos(1)
-                cedi = datos(2)
-                If cedi = 1 Then
-                    cedi = True
-                    If cedi = 0 Then
-                        cedi = False
+                usarProxy = datos(2)
+                If usarProxy = 1 Then
+                    usarProxy = True
+                    If usarProxy = 0 Then
+                        usarProxy = False
                     End If
                 End If
                 host = datos(3)
                 puerto = datos(4)
                 usuarioProxy = datos(5)
                 passProxy = datos(6)
-                ipProxy = datos(7)
+                dominio = datos(7)
                 Try
 
-                    If cedi = True Then
+                    If usarProxy = True Then
                         Dim cr As New System.Net.NetworkCredential
                         Dim pro As New System.Net.WebProxy(host, CInt(puerto))
-                        cr.Domain = ipProxy
+                        cr.Domain = dominio
                         cr.UserName = usuarioProxy
                         cr.Password = passProxy
                         pro.Credentials = cr
@@ -242,7 +242,7 @@ Partial Public Class TelleNor
                 End If
 
 
-                tippos = valor(totaldist)
+                tippos = GruposCompletos(totaldist)
                 contador = NG(totaldist, tippos) + ultimocontador
                 sobrantes = sobran(totaldist)
                 For NL = ultimocontador To contador - 1

@@ -20,7 +20,7 @@ Partial Public Class TelleNor
 
         nomarch_z = "A" & NoOCS & "Z.CSV"
 
-        Dim precio, cajast, cajastienda As String
+        Dim precio, costo_extendido, cajastienda As String
         Dim cantpedida As String
         Dim cantcajas, cantenviada As Integer
         Dim spread1, spread2, spread3, sku As String
@@ -69,8 +69,8 @@ Partial Public Class TelleNor
                     precio = Trim(spread_detalle.Sheets(0).GetText(x, 3))
                     precio = Formato(precio, 16, 2)
 
-                    cajast = Trim(spread_detalle.Sheets(0).GetText(x, 4))
-                    cajast = Formato(cajast, 17, 2)
+                    costo_extendido = Trim(spread_detalle.Sheets(0).GetText(x, 4))
+                    costo_extendido = Formato(costo_extendido, 17, 2)
                     cadena = NoOCc & ","
                     cadena = cadena & Backorder & ","
                     cadena = cadena & localidad & ","
@@ -78,7 +78,7 @@ Partial Public Class TelleNor
                     cadena = cadena & sku & ","
                     cadena = cadena & cantpedida & ","
                     cadena = cadena & precio & ","
-                    cadena = cadena & cajast
+                    cadena = cadena & costo_extendido
                     PrintLine(3, cadena)
                 End If
                 ' Per-store mode writes one C line per row and D lines from spread_distribucionc.
@@ -199,16 +199,16 @@ Partial Public Class TelleNor
             ' Uploads all six files in order. On failure, numero identifies the step that failed.
             Respuesta = mandandotodos(ncliente, password)
             If Respuesta.status = True Then 'si  mando correctamente los archivos a garverix
-                Dim objsocket As New jalmetro.Servicevelnetro
+                Dim objCliente As New jalmetro.Servicevelnetro
                 Dim resp1 As New jalmetro.movera_type
                 Dim resp2 As New jalmetro.movera_type
                 If cProxy.usar Then
-                    formulas.proxy()
+                    CredencialesProxy()
                     ' CInt throws when the port text is not numeric. The outer Catch then only
                     ' logs the error.
                     Dim miProxy As New Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                     miProxy.Credentials = cr
-                    objsocket.Proxy = miProxy
+                    objCliente.Proxy = miProxy
                 End If
                 Dim zz As Integer = 0
                 ' Only the five data files are moved here. The billing file, slot 5, goes to the
@@ -218,8 +218,8 @@ Partial Public Class TelleNor
                     ' three listed clients get a single mode-2 move within their own subfolders.
                     If ncliente <> "9989" And ncliente <> "9999" And ncliente <> "0001" Then
                         Try
-                            resp1 = objsocket.moverA(archivos(zz), ASN, subirservidor, respaldo, 2)
-                            resp2 = objsocket.moverA(archivos(zz), ASN, respaldo, "", 1)
+                            resp1 = objCliente.moverA(archivos(zz), ASN, subirservidor, respaldo, 2)
+                            resp2 = objCliente.moverA(archivos(zz), ASN, respaldo, "", 1)
 
                             If resp1.status = False Then
                                 aviso.Text = "Al subir el respaldo >>" & resp1.descerr
@@ -239,7 +239,7 @@ Partial Public Class TelleNor
 
                     Else
                         Try
-                            resp1 = objsocket.moverA(archivos(zz), ASN, subirservidor & "\" & ncliente, respaldo & "\" & ncliente, 2)
+                            resp1 = objCliente.moverA(archivos(zz), ASN, subirservidor & "\" & ncliente, respaldo & "\" & ncliente, 2)
                             If resp1.status = False Then
                                 aviso.Text = "Al subir el respaldo >>" & resp1.descerr
                                 EscribirErr("Al subir el respaldo >>" & resp1.descerr)
@@ -255,7 +255,7 @@ Partial Public Class TelleNor
                 Try
                     ' The billing file is always moved to "cobro", with no per-client subfolder. A
                     ' failed status is only logged.
-                    resp1 = objsocket.moverA(archivos(5), ASN, subirservidor, "cobro", 2)
+                    resp1 = objCliente.moverA(archivos(5), ASN, subirservidor, "cobro", 2)
                     If resp1.status = False Then
                         EscribirErr("Archivo C... " & resp1.descerr)
                     End If
@@ -272,7 +272,7 @@ Partial Public Class TelleNor
                 Exit Function
             Else 'no los mando, los borro
                 EscribirErr(Respuesta.errorm)
-                Dim objsocket2 As New jalmetro.Servicevelnetro
+                Dim objCliente As New jalmetro.Servicevelnetro
                 Dim zz As Integer
                 ' Respuesta.numero is the 1-based upload step that failed, and zz becomes a
                 ' 0-based index into archivos. For example, numero 3 (file C) gives zz 2, so A, B
@@ -283,10 +283,10 @@ Partial Public Class TelleNor
 
                 Try
                     If cProxy.usar Then
-                        formulas.proxy()
+                        CredencialesProxy()
                         Dim miProxy As New Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                         miProxy.Credentials = cr
-                        objsocket2.Proxy = miProxy
+                        objCliente.Proxy = miProxy
                     End If
 
                     ' Step 6 is the billing file, which lives in the "cobro" folder, so it is
@@ -294,11 +294,11 @@ Partial Public Class TelleNor
                     ' five data files.
                     If zz = 5 Then
                         zz = 4
-                        objsocket2.borrar(ASN, "cobro", archivos(5))
+                        objCliente.borrar(ASN, "cobro", archivos(5))
                     End If
                     For zz2 = 0 To zz
-                        objsocket2.borrar(ASN, respaldo, archivos(zz2))
-                        objsocket2.borrar(ASN, "", archivos(zz2))
+                        objCliente.borrar(ASN, respaldo, archivos(zz2))
+                        objCliente.borrar(ASN, "", archivos(zz2))
                     Next
                 Catch ex
                     EscribirErr("Error al mover el archivo en el Servidor " & ex.Message)
@@ -477,7 +477,7 @@ Partial Public Class TelleNor
         End Select
     End Function
     Private Function mandandoagarverix(ByVal usuario As String, ByVal password As String, ByVal nombrearchivo As String) As Boolean
-        Dim objsocket As New jalmetro.Servicevelnetro
+        Dim objCliente As New jalmetro.Servicevelnetro
         Dim resp_b As New jalmetro.UploadFile_Type
         Dim carpetasubirservidor As String
         Dim leercontenidodelArchivos As New oFile_Type
@@ -491,8 +491,8 @@ Partial Public Class TelleNor
             End If
             leercontenidodelArchivos = Leercontenidodearchivo(salvar & nombrearchivo)
             If leercontenidodelArchivos.Status Then
-                Dim archivoenjson As String
-                archivoenjson = leercontenidodelArchivos.Contenido
+                Dim contenido As String
+                contenido = leercontenidodelArchivos.Contenido
                 Try
                     ' Repeats the upload until the service reports success, at most three times; a
                     ' third failed status ends it as an exception does. The proxy is rebuilt on
@@ -503,12 +503,12 @@ Partial Public Class TelleNor
                         intentos = intentos + 1
                         aviso.Text = "Mandando el archivo a Garverix: " & nombrearchivo
                         If cProxy.usar Then
-                            formulas.proxy()
+                            CredencialesProxy()
                             Dim miProxy As New Net.WebProxy(cProxy.servidor, CInt(cProxy.puerto))
                             miProxy.Credentials = cr
-                            objsocket.Proxy = miProxy
+                            objCliente.Proxy = miProxy
                         End If
-                        resp_b = objsocket.UploadFile(usuario, password, ASN, nombrearchivo, archivoenjson, carpetasubirservidor)
+                        resp_b = objCliente.UploadFile(usuario, password, ASN, nombrearchivo, contenido, carpetasubirservidor)
                         If resp_b.Status = False Then
                             aviso.Text = "Al subir el Backup " & resp_b.DescErr
                             EscribirErr("Al subir el Backup " & resp_b.DescErr)

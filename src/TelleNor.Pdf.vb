@@ -6,22 +6,22 @@ Partial Public Class TelleNor
 
     Private Sub cmdpdf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdpdf.Click
         Dim seguir As Boolean = False
-        Dim locatio As New jalmetro.Servicevelnetro
-        Dim teb1 As Boolean
-        Dim teb2 As Boolean
+        Dim objCliente As New jalmetro.Servicevelnetro
+        Dim detalleListo As Boolean
+        Dim tiendasListas As Boolean
         Dim oFile As oFile_Type
-        Dim JalmeTroResult1 As New jalmetro.UploadFile_Type
-        Dim JalmeTroResult2 As New jalmetro.UploadFile_Type
-        teb1 = False
-        teb2 = False
+        Dim resultadoDetalle As New jalmetro.UploadFile_Type
+        Dim resultadoDistribucion As New jalmetro.UploadFile_Type
+        detalleListo = False
+        tiendasListas = False
         oFile = New oFile_Type
         Dim boveda As String = "reportes"
         Dim cadena As String
         If cProxy.usar Then
-            formulas.proxy()
+            CredencialesProxy()
             Dim myProxy As New WebProxy(cProxy.servidor, CInt(cProxy.puerto))
             myProxy.Credentials = cr
-            locatio.Proxy = myProxy
+            objCliente.Proxy = myProxy
         End If
         aviso.Text = ""
         Try
@@ -31,26 +31,26 @@ Partial Public Class TelleNor
             If bandera_distribucion Then
                 aviso.Text = "Generando la base de datos a Garverix....."
                 Try
-                    locatio.generando_header(txtcompra.Text, txtbacko.Text, txtlocalidad.Text, txtprove.Text, _
+                    objCliente.generando_header(txtcompra.Text, txtbacko.Text, txtlocalidad.Text, txtprove.Text, _
                    txtfecha.Text, txtFtrans.Text, txthtrans.Text, txtfactura.Text, txtcantidadT.Text, _
                   txtcostoT.Text, txtcajast.Text, cliente, 1)
                 Catch ex As Exception
                     aviso.Text = "Ocurrio un error al generar el Header "
                     Exit Sub
                 End Try
-                teb1 = archivosdetallePDF(txtcompra.Text, cliente)
-                teb2 = acomodar(cliente, txtcompra.Text)
-                If teb1 And teb2 Then
+                detalleListo = archivosdetallePDF(txtcompra.Text, cliente)
+                tiendasListas = acomodar(cliente, txtcompra.Text)
+                If detalleListo And tiendasListas Then
                     oFile = Leercontenidodearchivo(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
                     If oFile.Status = True Then
                         cadena = oFile.Contenido
                         Try
                             Dim intentos As Integer = 0
-                            Do Until JalmeTroResult1.Status
-                                If intentos = 3 Then Throw New Exception(JalmeTroResult1.DescErr)
+                            Do Until resultadoDetalle.Status
+                                If intentos = 3 Then Throw New Exception(resultadoDetalle.DescErr)
                                 intentos = intentos + 1
                                 aviso.Text = "Subiendo la base de datos a Garverix..... Detalle"
-                                JalmeTroResult1 = locatio.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
+                                resultadoDetalle = objCliente.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
                             Loop
                         Catch ex As Exception
                             aviso.Text = "Fallo la operación al subir la base de datos a Garverix..... Detalle inténtelo nuevamente"
@@ -69,11 +69,11 @@ Partial Public Class TelleNor
                         Try
 
                             Dim intentos As Integer = 0
-                            Do Until JalmeTroResult2.Status
-                                If intentos = 3 Then Throw New Exception(JalmeTroResult2.DescErr)
+                            Do Until resultadoDistribucion.Status
+                                If intentos = 3 Then Throw New Exception(resultadoDistribucion.DescErr)
                                 intentos = intentos + 1
                                 aviso.Text = "Subiendo la base de datos a Garverix..... Distribución"
-                                JalmeTroResult2 = locatio.UploadFile(cliente, password, ASN, "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
+                                resultadoDistribucion = objCliente.UploadFile(cliente, password, ASN, "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
                             Loop
                         Catch ex As Exception
                             aviso.Text = "Falló la operación de subir la base de datos a Garverix..... Distribución inténtelo nuevamente"
@@ -84,11 +84,11 @@ Partial Public Class TelleNor
                             Exit Sub
                         End Try
                     End If
-                    If JalmeTroResult1.Status And JalmeTroResult2.Status Then
+                    If resultadoDetalle.Status And resultadoDistribucion.Status Then
                         aviso.Text = "Cargando la base de datos ...."
-                        aviso.Text = locatio.cargar(ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
+                        aviso.Text = objCliente.cargar(ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
                         Try
-                            aviso.Text = locatio.cargar(ASN, "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
+                            aviso.Text = objCliente.cargar(ASN, "distribucionc_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
                         Catch ex As Exception
                             If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
                                 Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
@@ -108,7 +108,7 @@ Partial Public Class TelleNor
                         End If
                         aviso.Text = "Generando el reporte espere respuesta....."
                         Try
-                            locatio.reportaso(txtcompra.Text, cliente, ASN, boveda)
+                            objCliente.reportaso(txtcompra.Text, cliente, ASN, boveda)
                         Catch ex As Exception
                             If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
                                 Kill(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db")
@@ -125,7 +125,7 @@ Partial Public Class TelleNor
                 End If
             Else
                 Try
-                    locatio.generando_header(txtcompra.Text, txtbacko.Text, txtlocalidad.Text, txtprove.Text, _
+                    objCliente.generando_header(txtcompra.Text, txtbacko.Text, txtlocalidad.Text, txtprove.Text, _
                   txtfecha.Text, txtFtrans.Text, txthtrans.Text, txtfactura.Text, txtcantidadT.Text, _
                   txtcostoT.Text, txtcajast.Text, cliente, 0)
                 Catch ex As Exception
@@ -149,11 +149,11 @@ Partial Public Class TelleNor
                     cadena = oFile.Contenido
                     Try
                         Dim intentos As Integer = 0
-                        Do Until JalmeTroResult1.Status
-                            If intentos = 3 Then Throw New Exception(JalmeTroResult1.DescErr)
+                        Do Until resultadoDetalle.Status
+                            If intentos = 3 Then Throw New Exception(resultadoDetalle.DescErr)
                             intentos = intentos + 1
                             aviso.Text = "Subiendo la base de datos a Garverix..... Detalle"
-                            JalmeTroResult1 = locatio.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
+                            resultadoDetalle = objCliente.UploadFile(cliente, password, ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", cadena, boveda)
                         Loop
                     Catch ex As Exception
                         MsgBox("Error al subir el Detalle del PDF")
@@ -164,10 +164,10 @@ Partial Public Class TelleNor
                         Exit Sub
                     End Try
                 End If
-                If JalmeTroResult1.Status Then
+                If resultadoDetalle.Status Then
                     aviso.Text = "Cargando la base de datos ...."
                     Try
-                        aviso.Text = locatio.cargar(ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
+                        aviso.Text = objCliente.cargar(ASN, "detalle_" & txtcompra.Text & "_" & cliente & ".db", txtcompra.Text, cliente, bandera_distribucion, boveda)
                     Catch ex As Exception
                         aviso.Text = "Error al cargar la Base de Datos...."
                         If System.IO.File.Exists(salvar & "detalle_" & txtcompra.Text & "_" & cliente & ".db") = True Then
@@ -181,7 +181,7 @@ Partial Public Class TelleNor
 
                     aviso.Text = "Generando el reporte....."
                     Try
-                        locatio.reportaso(txtcompra.Text, cliente, ASN, boveda)
+                        objCliente.reportaso(txtcompra.Text, cliente, ASN, boveda)
                     Catch ex As Exception
                         MsgBox("Error al mostra el PDF")
                         EscribirErr(ex.Message)
@@ -211,16 +211,16 @@ Partial Public Class TelleNor
     End Sub
     Private Function acomodar(ByVal ncliente As String, ByVal oc As String) As String
         Try
-            Dim iftotal, tiendas, j, w, i As Integer
+            Dim totaltiendas, tiendas, j, w, i As Integer
             Dim guardar As String
             Dim valor As Boolean
-            Dim uno, tres As String
+            Dim columnas, valores As String
             Dim cadena As String
-            iftotal = spread_distribucionc.Sheets(0).RowCount
+            totaltiendas = spread_distribucionc.Sheets(0).RowCount
             j = 0
-            valor = formulas.valor(iftotal)
-            tiendas = formulas.NG(iftotal, valor) - 1
-            w = formulas.sobran(iftotal)
+            valor = GruposCompletos(totaltiendas)
+            tiendas = NG(totaltiendas, valor) - 1
+            w = sobran(totaltiendas)
             FileOpen(1, salvar & "\" & "distribucionc_" & txtcompra.Text & "_" & ncliente & ".db", OpenMode.Output)
             If valor = True Then
                 For i = 0 To tiendas
@@ -239,12 +239,12 @@ Partial Public Class TelleNor
                         j = j + 4
                         PrintLine(1, guardar)
                     Else
-                        uno = ultimoT(w, 1, 0)
-                        cadena = "insert into tiendas (ID," & uno & ") " _
+                        columnas = ultimoT(w, 1, 0)
+                        cadena = "insert into tiendas (ID," & columnas & ") " _
                      & "values ('"
-                        tres = ultimoT(w, 2, j)
+                        valores = ultimoT(w, 2, j)
 
-                        cadena = cadena & EscaparSql(oc) & "','" & tres & "','" & EscaparSql(ncliente) & "')"
+                        cadena = cadena & EscaparSql(oc) & "','" & valores & "','" & EscaparSql(ncliente) & "')"
                         PrintLine(1, cadena)
                     End If
                 Next

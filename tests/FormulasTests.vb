@@ -14,14 +14,14 @@ Public Class FormulasTests
     <InlineData("FAC1001", True)>
     <InlineData("", False)>
     <InlineData("FAC-1", False)>
-    Public Sub aLFANUMERICO_SoloAceptaLetrasYNumeros(ByVal factura As String, ByVal esperado As Boolean)
-        Assert.Equal(esperado, CBool(Ventana.Regla("aLFANUMERICO", factura)))
+    Public Sub Alfanumerico_SoloAceptaLetrasYNumeros(ByVal factura As String, ByVal esperado As Boolean)
+        Assert.Equal(esperado, CBool(Ventana.Regla("Alfanumerico", factura)))
     End Sub
 
     <Fact>
-    Public Sub valorNGsobran_AgrupanLasTiendasDeCuatroEnCuatro()
-        Assert.True(CBool(Ventana.Regla("valor", 8)))
-        Assert.False(CBool(Ventana.Regla("valor", 10)))
+    Public Sub GruposCompletosNGsobran_AgrupanLasTiendasDeCuatroEnCuatro()
+        Assert.True(CBool(Ventana.Regla("GruposCompletos", 8)))
+        Assert.False(CBool(Ventana.Regla("GruposCompletos", 10)))
         Assert.Equal(2, CInt(Ventana.Regla("NG", 10, True)))
         Assert.Equal(3, CInt(Ventana.Regla("NG", 10, False)))
         Assert.Equal(2, CInt(Ventana.Regla("sobran", 10)))
