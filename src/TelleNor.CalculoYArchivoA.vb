@@ -305,7 +305,7 @@ Partial Public Class TelleNor
                 CSku_det.SkuDet_Tot = acumulado
                 ' The upper limit allows 5% over the detail total. Math.Round rounds halves to
                 ' even, so 200 gives 210 but 50 gives 52 (2.5 rounds to 2).
-                CSku_det.Limite_Mayor = acumulado + Math.Round(acumulado * 0.05)
+                CSku_det.Limite_Mayor = acumulado + Math.Round(acumulado * (Porciento / 100))
             Else
                 CSku_det.SkuDet_Tot_f = acumulado1
             End If

@@ -9,7 +9,6 @@ Partial Public Class TelleNor
     ''' </summary>
     <STAThread()>
     Public Shared Sub Main()
-        ' Run blocks until this form closes, and closing it ends the message loop and the program.
         System.Windows.Forms.Application.Run(New TelleNor())
     End Sub
     Public Sub New()
@@ -22,15 +21,11 @@ Partial Public Class TelleNor
 
     'Form overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' When disposing is False the call comes from the finalizer, where other managed objects
-        ' must not be touched, so the component list is released only on an explicit Dispose.
         If disposing Then
-            ' components stays Nothing when the designer created no container-owned components.
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
         End If
-        ' The base form must be disposed on both paths so its window handle is always released.
         MyBase.Dispose(disposing)
     End Sub
 
@@ -72,22 +67,12 @@ Partial Public Class TelleNor
     ''' folder&gt;\TxtoutAG\name".
     ''' </summary>
     Public salvar As String = Application.StartupPath & "\TxtoutAG\"
-    ''' <summary>
-    ''' Space(100) makes BB a string of exactly 100 spaces.
-    ''' </summary>
     Public BB As String = Space(100)
     Public RUTA As String
-    ''' <summary>
-    ''' Csku and vt are declared without bounds, so they stay Nothing until something ReDims them,
-    ''' and indexing them before that throws.
-    ''' </summary>
     Public Csku() As Object
     Public vt() As Object
     Public estilo As String
     Public OCS As String
-    ''' <summary>
-    ''' An Integer tops out at 2,147,483,647, and going past it raises an OverflowException.
-    ''' </summary>
     Public cantidad_total As Integer
     Public costo_total As Double
     Public cajasnull As Boolean
